@@ -1,0 +1,428 @@
+using Microsoft.VisualBasic;
+using Microsoft.VisualBasic.CompilerServices;
+using System;
+using System.ComponentModel;
+using System.Globalization;
+using System.Threading;
+using System.Windows.Forms;
+
+namespace selsaRio
+{
+    /// <summary>
+    /// Text box that filters keystrokes by the chosen KeystrokeOption, beeps on rejected keys,
+    /// selects or places the caret on focus, and can trim spaces on leave. Backspace and Enter
+    /// always pass through.
+    /// </summary>
+    public class ExtendedTextbox : TextBox
+    {
+        private ExtendedTextbox.KeystrokeOption _meKeystrokeOption;
+        private bool _mbDecimalPoint;
+        private bool _mbHighlightText;
+        private bool _mbMinusSign;
+        private bool _mbThousandsSeparator;
+        private bool _mbTrimSpaces;
+        private string mtDecimal;
+        private string mtMinus;
+        private const string mtLOWER_A = "a";
+        private const string mtUPPER_A = "A";
+        private const string mtLOWER_Z = "z";
+        private const string mtUPPER_Z = "Z";
+        private const string mtZERO = "0";
+        private const string mtNINE = "9";
+        private const string mtDASH = "-";
+        private const string mtLEFT_PAREN = "(";
+        private const string mtRIGHT_PAREN = ")";
+        private const string mtSPACE = " ";
+        private const int miKEY_BACKSPACE = 8;
+        private const int miKEY_ENTER = 13;
+        private string mtSeparator;
+        private bool mbIgnoreKeystroke;
+        private ExtendedTextbox.KeyPressed meLastKeystroke;
+
+        [Description("Extension Property: Sets whether or not one decimal point is accepted when the _Keystrokes property is set to NumbersOnly")]
+        public bool belnezaDecimalPoint
+        {
+            get
+            {
+                bool result = this._mbDecimalPoint;
+                return result;
+            }
+            set
+            {
+                this._mbDecimalPoint = value;
+            }
+        }
+
+        [Description("Extension Property: Sets whether or not text in the textbox is highlighted when the textbox receives the focus")]
+        public bool belnezaHighlightText
+        {
+            get
+            {
+                bool result = this._mbHighlightText;
+                return result;
+            }
+            set
+            {
+                this._mbHighlightText = value;
+            }
+        }
+
+        [Description("Extension Property: Sets which subset of keystrokes is accepted by the textbox\r\n\r\nAll - all keystrokes like standard textbox\r\nLettersOnly - a-z, A-Z, space\r\nNumbersOnly - 0-9 plus minus sign, decimal point, thousands separator when allowed\r\nNoSpecialChar - a-z, A-Z, 0-9, space\r\nPhoneChar - 0-9, (), -, space")]
+        public ExtendedTextbox.KeystrokeOption belnezaKeyStrokes
+        {
+            get
+            {
+                ExtendedTextbox.KeystrokeOption result = this._meKeystrokeOption;
+                return result;
+            }
+            set
+            {
+                this._meKeystrokeOption = value;
+            }
+        }
+
+        [Description("Extension Property: Sets whether or not one minus sign is accepted in the first character position when the _Keystrokes property is set to NumbersOnly")]
+        public bool belnezaMinusSign
+        {
+            get
+            {
+                bool result = this._mbMinusSign;
+                return result;
+            }
+            set
+            {
+                this._mbMinusSign = value;
+            }
+        }
+
+        [Description("Extension Property: Sets whether or not thousands separators are accepted when the _Keystrokes property is set to NumbersOnly")]
+        public bool belnezaThousandsSeparator
+        {
+            get
+            {
+                bool result = this._mbThousandsSeparator;
+                return result;
+            }
+            set
+            {
+                this._mbThousandsSeparator = value;
+            }
+        }
+
+        [Description("Extension Property: Sets whether or not leading and trailing spaces are removed from the text when the textbox loses the focus")]
+        public bool belnezaTrimSpaces
+        {
+            get
+            {
+                bool result = this._mbTrimSpaces;
+                return result;
+            }
+            set
+            {
+                this._mbTrimSpaces = value;
+            }
+        }
+
+        public ExtendedTextbox()
+        {
+            base.HandleCreated += new EventHandler(this.ExtendedTextbox_HandleCreated);
+            this.mbIgnoreKeystroke = false;
+            this._mbDecimalPoint = true;
+            this._mbHighlightText = true;
+            this._mbMinusSign = true;
+            this._mbThousandsSeparator = true;
+            this._mbTrimSpaces = false;
+            // The decimal, group and minus strings come from the thread culture at construction
+            // time, so a culture changed afterwards is not picked up by this instance.
+            CultureInfo cultureInfo = new CultureInfo(Thread.CurrentThread.CurrentCulture.ToString());
+            NumberFormatInfo numberFormat = cultureInfo.NumberFormat;
+            this.mtDecimal = numberFormat.NumberDecimalSeparator;
+            this.mtSeparator = numberFormat.NumberGroupSeparator;
+            this.mtMinus = numberFormat.NegativeSign;
+            numberFormat = null;
+            cultureInfo = null;
+        }
+
+        /// <summary>
+        /// Clears the text each time the window handle is created, so any text set before the
+        /// handle exists is discarded.
+        /// </summary>
+        private void ExtendedTextbox_HandleCreated(object sender, EventArgs e)
+        {
+            this.Text = "";
+        }
+
+        protected override void OnGotFocus(EventArgs e)
+        {
+            ExtendedTextbox extendedTextbox = this;
+            if (this._mbHighlightText)
+            {
+                extendedTextbox.SelectAll();
+            }
+            else
+            {
+                extendedTextbox.SelectionLength = 0;
+                extendedTextbox.SelectionStart = extendedTextbox.Text.Length;
+            }
+            extendedTextbox = null;
+        }
+
+        /// <summary>
+        /// Records which physical key produced the next KeyPress, because KeyPress alone cannot
+        /// tell the number-pad decimal key or the space bar apart from other keys giving the same
+        /// character.
+        /// </summary>
+        protected override void OnKeyDown(KeyEventArgs e)
+        {
+            string text = e.KeyCode.ToString().ToLower();
+            if (Operators.CompareString(text, "decimal", false) == 0)
+            {
+                this.meLastKeystroke = ExtendedTextbox.KeyPressed.NumberPadDecimal;
+            }
+            else if (Operators.CompareString(text, "space", false) == 0)
+            {
+                this.meLastKeystroke = ExtendedTextbox.KeyPressed.SpaceBar;
+            }
+            else
+            {
+                this.meLastKeystroke = ExtendedTextbox.KeyPressed.NothingSpecial;
+            }
+        }
+
+        /// <summary>
+        /// Character codes 8 (backspace) and 13 (enter) bypass every filter so editing and form
+        /// submission keep working in all modes.
+        /// </summary>
+        protected override void OnKeyPress(KeyPressEventArgs e)
+        {
+            switch (Strings.Asc(e.KeyChar))
+            {
+                case 8:
+                case 13:
+                    break;
+                default:
+                    switch (this._meKeystrokeOption)
+                    {
+                        case ExtendedTextbox.KeystrokeOption.All:
+                            break;
+                        case ExtendedTextbox.KeystrokeOption.LettersOnly:
+                            this.AllowLettersOnly(e);
+                            break;
+                        case ExtendedTextbox.KeystrokeOption.NumbersOnly:
+                            this.AllowNumbersOnly(e);
+                            break;
+                        case ExtendedTextbox.KeystrokeOption.NoSpecialChar:
+                            this.AllowNoSpecialChar(e);
+                            break;
+                        case ExtendedTextbox.KeystrokeOption.PhoneChar:
+                            this.AllowPhoneChar(e);
+                            break;
+                    }
+                    break;
+            }
+        }
+
+        protected override void OnLeave(EventArgs e)
+        {
+            if (this._mbTrimSpaces)
+            {
+                this.Text = this.Text.Trim();
+            }
+        }
+
+        private void AllowLettersOnly(KeyPressEventArgs e)
+        {
+            KeyPressEventArgs e2 = e;
+            // A character passes if it falls between "a" and "z" or between "A" and "Z" by string
+            // comparison, or is a space; everything else is rejected with a beep.
+            if (Operators.CompareString(Conversions.ToString(e2.KeyChar), "a", false) < 0 | Operators.CompareString(Conversions.ToString(e2.KeyChar), "z", false) > 0)
+            {
+                if (Operators.CompareString(Conversions.ToString(e2.KeyChar), "A", false) < 0 | Operators.CompareString(Conversions.ToString(e2.KeyChar), "Z", false) > 0)
+                {
+                    if (Operators.CompareString(Conversions.ToString(e2.KeyChar), " ", false) != 0)
+                    {
+                        this.DumpKeystroke(e, true);
+                    }
+                }
+            }
+            e2 = null;
+        }
+
+        /// <summary>
+        /// Accepts digits, plus one culture minus sign at position 0, one culture decimal separator
+        /// and any number of culture group separators, each only when its property allows it.
+        /// </summary>
+        private void AllowNumbersOnly(KeyPressEventArgs e)
+        {
+            // Skips the filter once for the character that was injected with SendKeys below, so
+            // the substituted separator is not judged again and rejected.
+            if (this.mbIgnoreKeystroke)
+            {
+                this.mbIgnoreKeystroke = false;
+                return;
+            }
+            bool flag;
+            string text = Conversions.ToString(e.KeyChar);
+            bool flag2 = false;
+
+            // The number-pad decimal key is treated as the culture decimal separator whatever
+            // character it produced, and the space bar counts as the group separator only when
+            // that separator is the no-break space (code 160).
+            switch (this.meLastKeystroke)
+            {
+                case ExtendedTextbox.KeyPressed.NumberPadDecimal:
+                    text = this.mtDecimal;
+                    flag2 = true;
+                    break;
+                case ExtendedTextbox.KeyPressed.SpaceBar:
+                    if (Strings.Asc(this.mtSeparator) == 160)
+                    {
+                        text = this.mtSeparator;
+                        flag2 = true;
+                    }
+                    break;
+            }
+            flag = false;
+            string text2 = text;
+            if (Operators.CompareString(text2, this.mtMinus, false) == 0)
+            {
+                if (this._mbMinusSign)
+                {
+                    // A minus sign is rejected unless the caret is at the first position. Existing
+                    // text after the caret is not checked, so a second minus can still be typed at
+                    // position 0.
+                    if (this.SelectionStart > 0)
+                    {
+                        flag = true;
+                    }
+                }
+                else
+                {
+                    flag = true;
+                }
+            }
+            else if (Operators.CompareString(text2, this.mtDecimal, false) == 0)
+            {
+                if (this._mbDecimalPoint)
+                {
+                    // Only one decimal separator is allowed; any further one is rejected with a
+                    // beep, including one typed over a selection that contains the existing
+                    // separator.
+                    if (this.Text.IndexOf(Conversions.ToChar(this.mtDecimal)) > -1)
+                    {
+                        flag = true;
+                    }
+                    else if (flag2)
+                    {
+                        this.DumpKeystroke(e, false);
+                        this.mbIgnoreKeystroke = true;
+                        SendKeys.Send(this.mtDecimal);
+                    }
+                }
+                else
+                {
+                    flag = true;
+                }
+            }
+            else if (Operators.CompareString(text2, this.mtSeparator, false) == 0)
+            {
+                if (this._mbThousandsSeparator)
+                {
+                    // A group separator typed directly is accepted as is; only one coming from the
+                    // space bar is replaced through SendKeys.
+                    if (flag2)
+                    {
+                        this.DumpKeystroke(e, false);
+                        this.mbIgnoreKeystroke = true;
+                        SendKeys.Send(this.mtSeparator);
+                    }
+                }
+                else
+                {
+                    flag = true;
+                }
+            }
+            else if (Operators.CompareString(Conversions.ToString(e.KeyChar), "0", false) < 0 || Operators.CompareString(Conversions.ToString(e.KeyChar), "9", false) > 0)
+            {
+                flag = true;
+            }
+            if (flag)
+            {
+                this.DumpKeystroke(e, true);
+            }
+        }
+
+        private void AllowNoSpecialChar(KeyPressEventArgs e)
+        {
+            KeyPressEventArgs e2 = e;
+            // Same as the letters check, with "0" to "9" also allowed.
+            if (Operators.CompareString(Conversions.ToString(e2.KeyChar), "a", false) < 0 | Operators.CompareString(Conversions.ToString(e2.KeyChar), "z", false) > 0)
+            {
+                if (Operators.CompareString(Conversions.ToString(e2.KeyChar), "A", false) < 0 | Operators.CompareString(Conversions.ToString(e2.KeyChar), "Z", false) > 0)
+                {
+                    if (Operators.CompareString(Conversions.ToString(e2.KeyChar), "0", false) < 0 | Operators.CompareString(Conversions.ToString(e2.KeyChar), "9", false) > 0)
+                    {
+                        if (Operators.CompareString(Conversions.ToString(e2.KeyChar), " ", false) != 0)
+                        {
+                            this.DumpKeystroke(e, true);
+                        }
+                    }
+                }
+            }
+            e2 = null;
+        }
+
+        private void AllowPhoneChar(KeyPressEventArgs e)
+        {
+            KeyPressEventArgs e2 = e;
+            // Allows digits, dash, both parentheses and space only; the order or count of these is
+            // not checked.
+            if (Operators.CompareString(Conversions.ToString(e2.KeyChar), "0", false) < 0 | Operators.CompareString(Conversions.ToString(e2.KeyChar), "9", false) > 0)
+            {
+                if (Operators.CompareString(Conversions.ToString(e2.KeyChar), "-", false) != 0)
+                {
+                    if (Operators.CompareString(Conversions.ToString(e2.KeyChar), "(", false) != 0)
+                    {
+                        if (Operators.CompareString(Conversions.ToString(e2.KeyChar), ")", false) != 0)
+                        {
+                            if (Operators.CompareString(Conversions.ToString(e2.KeyChar), " ", false) != 0)
+                            {
+                                this.DumpKeystroke(e, true);
+                            }
+                        }
+                    }
+                }
+            }
+            e2 = null;
+        }
+
+        /// <summary>
+        /// Marks the key as handled so the text box does not insert it, and beeps unless soundBeep
+        /// is false, which is used when a key is replaced rather than refused.
+        /// </summary>
+        private void DumpKeystroke(KeyPressEventArgs e, bool soundBeep = true)
+        {
+            e.Handled = true;
+            if (soundBeep)
+            {
+                Interaction.Beep();
+            }
+        }
+
+        public enum KeystrokeOption
+        {
+            All,
+            LettersOnly,
+            NumbersOnly,
+            NoSpecialChar,
+            PhoneChar
+        }
+
+        private enum KeyPressed
+        {
+            NumberPadDecimal,
+            SpaceBar,
+            NothingSpecial
+        }
+    }
+}

@@ -1,0 +1,553 @@
+Imports System.Drawing.Printing
+
+Public Class Print_Window
+
+    ''' <summary>
+    ''' Index of the next character to print. It is shared between BeginPrint and PrintPage.
+    ''' </summary>
+    Private _checkPrint As Integer
+    Private _lastSavePath As String = ""
+    ''' <summary>
+    ''' Used when the window is shown without Go, so the text-loading step still has a source to
+    ''' read.
+    ''' </summary>
+    Private _printSource As New C_Print_Source
+    Private _tooltipsActive As Boolean = True
+
+    Friend WithEvents _printDocument As System.Drawing.Printing.PrintDocument
+    Friend WithEvents _printSetupDialog As System.Windows.Forms.PageSetupDialog
+    Friend WithEvents _printPreviewDialog As System.Windows.Forms.PrintPreviewDialog
+    Friend WithEvents _printDialog As System.Windows.Forms.PrintDialog
+    Friend WithEvents _saveFileDialog As System.Windows.Forms.SaveFileDialog
+
+#Region " Print Document and Dialog Events "
+
+    'the print windows events
+    Private Sub Print_Window_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' Takes effect only when set before the window loads.
+        btnSave.Visible = _showSave
+    End Sub
+
+    Private Sub Print_Window_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
+        ' The print objects are created and the text is loaded only once the window is on screen.
+        ' Until then the "please wait" label stays visible. The toolbar buttons depend on the
+        ' objects created here.
+        InitializeWindow()
+        ' Applies the Ctrl+T state, or the value set through TooltipsActive, once the window is
+        ' shown.
+        tlpToolTips.Active = _tooltipsActive
+    End Sub
+
+    'Perform actions depending on which button was clicked.
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
+        ' A new dialog is created for each save, so only _lastSavePath carries over between saves.
+        _saveFileDialog = New SaveFileDialog
+        With _saveFileDialog
+            .AddExtension = True
+            .CheckFileExists = False
+            .CheckPathExists = True
+            .Filter = "Richtext (*.rtf)|*.rtf|Text (*.txt)|*.txt"
+            .FilterIndex = 0
+            .InitialDirectory = _lastSavePath
+            .OverwritePrompt = True
+            .RestoreDirectory = True
+            .ShowHelp = False
+            .SupportMultiDottedExtensions = True
+            .Title = "Save Print Document"
+            .ValidateNames = True
+            If .ShowDialog = Windows.Forms.DialogResult.OK Then
+                ' The extension test is case-sensitive. Any name not ending in lower-case ".rtf",
+                ' including ".RTF", is written as plain text.
+                If .FileName.EndsWith(".rtf") Then
+                    rtbText.SaveFile(.FileName, RichTextBoxStreamType.RichText)
+                Else
+                    rtbText.SaveFile(.FileName, RichTextBoxStreamType.PlainText)
+                End If
+                _lastSavePath = .FileName
+            End If
+        End With
+
+        rtbText.Focus()
+    End Sub
+
+    Private Sub btnPageSetup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPageSetup.Click
+        With _printSetupDialog
+            Select Case .ShowDialog
+                Case Windows.Forms.DialogResult.OK
+                ' Copies the user's choices back into the document so that Preview and Print both
+                ' use them. On Cancel the earlier settings stay.
+                _printDocument.DefaultPageSettings = .PageSettings
+                _printDocument.PrinterSettings = .PrinterSettings
+            End Select
+        End With
+        rtbText.Focus()
+    End Sub
+
+    Private Sub Preview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Preview.Click
+        _printDocument.DocumentName = _documentName
+        With _printPreviewDialog
+            ' Opens the preview maximized so a full page fits on screen.
+            .WindowState = FormWindowState.Maximized
+            .ShowDialog()
+        End With
+        rtbText.Focus()
+    End Sub
+
+    Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
+        'Give printDocument a value and show the print dialog.
+        _printDialog.Document = _printDocument
+        ' Prints only when the user confirms the dialog. Cancel prints nothing.
+        If _printDialog.ShowDialog = Windows.Forms.DialogResult.OK Then _printDocument.Print()
+        rtbText.Focus()
+    End Sub
+
+    Private Sub btnDone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
+        Me.Close()
+    End Sub
+
+#End Region
+
+#Region " RTB Events "
+
+    ' rtbText events
+    Private Sub rtbText_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles rtbText.KeyDown
+        ' Marking every key as handled keeps the text read-only. Because KeyPreview is on, the
+        ' form's KeyDown still sees Ctrl+T before this handler runs.
+        e.Handled = True
+    End Sub
+
+    Private Sub rtbText_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles rtbText.KeyPress
+        ' Also swallows typed characters that KeyDown alone does not stop.
+        e.Handled = True
+    End Sub
+
+#End Region
+
+#Region " Print Doc Events "
+
+    Private Sub _printDocument_BeginPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles _printDocument.BeginPrint
+        ' Resets the character position at the start of every job. Preview and Print run separate
+        ' jobs on the same document, so without this reset a print after a preview would start
+        ' where the preview ended.
+        _checkPrint = 0
+    End Sub
+    ''' <summary>
+    ''' Prints one page starting at character index _checkPrint. RichTextBoxPrintCtrl.Print returns
+    ''' the index of the first character that did not fit, and the next PrintPage call continues
+    ''' from there. Pages are requested until every character of TextLength has been printed.
+    ''' </summary>
+    Private Sub _printDocument_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles _printDocument.PrintPage
+
+        'Use the Print method in the RichTextBoxPrintCtrl control.
+        _checkPrint = rtbText.Print(_checkPrint, rtbText.TextLength, e)
+
+        'Do we have more pages to print?
+        If (_checkPrint < rtbText.TextLength) Then e.HasMorePages = True Else e.HasMorePages = False
+
+    End Sub
+
+#End Region
+
+#Region " Print window properties "
+
+    Private _documentName As String = "Print Window Document"
+    Private _hideSelection As Boolean = False
+    Private _showSave As Boolean = True
+    Private _titleText As String = "Print Window"
+
+    'Public properties  - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - -
+
+#Region " Appearance "
+
+#Region " General "
+
+    Public Property DocumentName() As String
+        Get
+            Dim r As String = _documentName
+            Return r
+        End Get
+        Set(ByVal Value As String)
+            ' In VB, Nothing compares equal to String.Empty. A Nothing value is therefore stored
+            ' as "" and the getter never returns Nothing. OrElse stops Length from being read on
+            ' Nothing.
+            If Value = [String].Empty OrElse Value.Length <= 0 Then
+                _documentName = ""
+            Else
+                _documentName = Value
+            End If
+        End Set
+    End Property
+
+    Public Property HideSelection() As Boolean
+        Get
+            Dim r As Boolean = _hideSelection
+            Return r
+        End Get
+        Set(ByVal Value As Boolean)
+            _hideSelection = Value
+        End Set
+    End Property
+
+    Public Property ShowSave() As Boolean
+        Get
+            Dim r As Boolean = _showSave
+            Return r
+        End Get
+        Set(ByVal Value As Boolean)
+            _showSave = Value
+        End Set
+    End Property
+
+    Public Property TitleText() As String
+        Get
+            Dim r As String = _titleText
+            Return r
+        End Get
+        Set(ByVal Value As String)
+            ' Same rule as DocumentName: Nothing or empty is stored as "".
+            If Value = [String].Empty OrElse Value.Length <= 0 Then
+                _titleText = ""
+            Else
+                _titleText = Value
+            End If
+        End Set
+    End Property
+
+#End Region
+
+#End Region
+
+#Region " Page Setup "
+
+    'Page Setup properties  - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - -
+
+    Private _allowMargins As Boolean = True
+    Private _allowOrientation As Boolean = True
+    Private _allowPaper As Boolean = True
+    Private _allowPrinter As Boolean = True
+    Private _marginBottom As Integer = 100
+    Private _marginLeft As Integer = 100
+    Private _marginRight As Integer = 100
+    Private _marginTop As Integer = 100
+    Private _landscape As Boolean = False
+
+    Public Property AllowMargins() As Boolean
+        Get
+            Dim r As Boolean = _allowMargins
+            Return r
+        End Get
+        Set(ByVal Value As Boolean)
+            _allowMargins = Value
+        End Set
+    End Property
+
+    Public Property AllowOrientation() As Boolean
+        Get
+            Dim r As Boolean = _allowOrientation
+            Return r
+        End Get
+        Set(ByVal Value As Boolean)
+            _allowOrientation = Value
+        End Set
+    End Property
+
+    Public Property AllowPaper() As Boolean
+        Get
+            Dim r As Boolean = _allowPaper
+            Return r
+        End Get
+        Set(ByVal Value As Boolean)
+            _allowPaper = Value
+        End Set
+    End Property
+
+    Public Property AllowPrinter() As Boolean
+        Get
+            Dim r As Boolean = _allowPrinter
+            Return r
+        End Get
+        Set(ByVal Value As Boolean)
+            _allowPrinter = Value
+        End Set
+    End Property
+
+    'Get the user value. If the value exceeds the limits
+    'adjust the value to the limit.
+    Public Property BottomMargin() As Single
+        Get
+            Dim r As Single = _marginBottom / 100
+            Return r
+        End Get
+        Set(ByVal Value As Single)
+            Dim v As Single
+            Select Case Value
+                Case Is < -22
+                    v = -22
+                Case Is > 22
+                    v = 22
+                Case Else
+                    v = Value
+            End Select
+            ' Stored in hundredths of an inch, the unit used by PrintDocument margins. For
+            ' example, 1.25 is stored as 125, and the default of 100 reads back as 1.0. Top and
+            ' bottom accept -22 to 22.
+            _marginBottom = CInt(v * 100)
+        End Set
+    End Property
+
+    Public Property Landscape() As Boolean
+        Get
+            Dim r As Boolean = _landscape
+            Return r
+        End Get
+        Set(ByVal Value As Boolean)
+            _landscape = Value
+        End Set
+    End Property
+
+    'Get the user value. If the value exceeds the limits
+    'adjust the value to the limit.
+    Public Property LeftMargin() As Single
+        Get
+            Dim r As Single = _marginLeft / 100
+            Return r
+        End Get
+        Set(ByVal Value As Single)
+            Dim v As Single
+            Select Case Value
+                Case Is < 0
+                    v = 0
+                Case Is > 22
+                    v = 22
+                Case Else
+                    v = Value
+            End Select
+            ' Left and right are clamped to 0 to 22 inches, so a negative value is stored as 0.
+            ' CInt rounds to the nearest hundredth.
+            _marginLeft = CInt(v * 100)
+        End Set
+    End Property
+
+    'Get the user value. If the value exceeds the limits
+    'adjust the value to the limit.
+    Public Property RightMargin() As Single
+        Get
+            Dim r As Single = _marginRight / 100
+            Return r
+        End Get
+        Set(ByVal Value As Single)
+            Dim v As Single
+            Select Case Value
+                Case Is < 0
+                    v = 0
+                Case Is > 22
+                    v = 22
+                Case Else
+                    v = Value
+            End Select
+            _marginRight = CInt(v * 100)
+        End Set
+    End Property
+
+    'Get the user value. If the value exceeds the limits
+    'adjust the value to the limit.
+    Public Property TopMargin() As Single
+        Get
+            Dim r As Single = _marginTop / 100
+            Return r
+        End Get
+        Set(ByVal Value As Single)
+            Dim v As Single
+            Select Case Value
+                Case Is < -22
+                    v = -22
+                Case Is > 22
+                    v = 22
+                Case Else
+                    v = Value
+            End Select
+            _marginTop = CInt(v * 100)
+        End Set
+    End Property
+
+#End Region
+
+#Region " Print Dialog "
+
+    'Print dialog properties  - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - 
+
+    Private _allowPrintToFile As Boolean = True
+    Private _allowSelection As Boolean = True
+    Private _allowSomePages As Boolean = True
+    Private _showHelp As Boolean = False
+    Private _showNetwork As Boolean = False
+
+    Public Property AllowPrintToFile() As Boolean
+        Get
+            Dim r As Boolean = _allowPrintToFile
+            Return r
+        End Get
+        Set(ByVal Value As Boolean)
+            _allowPrintToFile = Value
+        End Set
+    End Property
+
+    Public Property AllowSelection() As Boolean
+        Get
+            Dim r As Boolean = _allowSelection
+            Return r
+        End Get
+        Set(ByVal Value As Boolean)
+            _allowSelection = Value
+        End Set
+    End Property
+
+    Public Property AllowSomePages() As Boolean
+        Get
+            Dim r As Boolean = _allowSomePages
+            Return r
+        End Get
+        Set(ByVal Value As Boolean)
+            _allowSomePages = Value
+        End Set
+    End Property
+
+    Public Property ShowHelp() As Boolean
+        Get
+            Dim r As Boolean = _showHelp
+            Return r
+        End Get
+        Set(ByVal Value As Boolean)
+            _showHelp = Value
+        End Set
+    End Property
+
+    Public Property ShowNetwork() As Boolean
+        Get
+            Dim r As Boolean = _showNetwork
+            Return r
+        End Get
+        Set(ByVal Value As Boolean)
+            _showNetwork = Value
+        End Set
+    End Property
+
+    Public Property TooltipsActive() As Boolean
+        Get
+            Dim r As Boolean = _tooltipsActive
+            Return r
+        End Get
+        Set(ByVal Value As Boolean)
+            _tooltipsActive = Value
+        End Set
+    End Property
+
+#End Region
+
+#End Region
+
+#Region " Sub - - Initialize Window "
+
+    ''' <summary>
+    ''' This is the only place the public properties are read. Values set after the window has been
+    ''' shown do not reach the dialogs, the margins or the text box.
+    ''' </summary>
+    Private Sub InitializeWindow()
+
+        _printDocument = New PrintDocument
+        _printSetupDialog = New PageSetupDialog
+        _printDialog = New PrintDialog
+        _printPreviewDialog = New PrintPreviewDialog
+
+        'Attach the print document to the page setup and print dialog.
+        'setup dialog apperarnces
+        With _printSetupDialog
+            .AllowMargins = _allowMargins
+            .AllowOrientation = _allowOrientation
+            .AllowPaper = _allowPaper
+            .AllowPrinter = _allowPrinter
+            .ShowHelp = _showHelp
+            .ShowNetwork = _showNetwork
+            .Document = _printDocument
+        End With
+
+        'Assign page settings
+        With _printSetupDialog.Document.DefaultPageSettings
+            ' Copies the stored hundredths straight into the document's margins. Landscape is set
+            ' here as well, before the user opens Setup.
+            .Margins.Top = _marginTop
+            .Margins.Left = _marginLeft
+            .Margins.Right = _marginRight
+            .Margins.Bottom = _marginBottom
+            .Landscape = _landscape
+        End With
+
+        _printPreviewDialog.Document = _printDocument
+
+        'print dialog appearances
+        With _printDialog
+            .AllowPrintToFile = _allowPrintToFile
+            .AllowSelection = _allowSelection
+            .AllowSomePages = _allowSomePages
+            .ShowHelp = _showHelp
+            .ShowNetwork = _showNetwork
+            .Document = _printDocument
+        End With
+
+        'set title 
+        Me.Text = _titleText
+
+        'set rich text box options
+        With rtbText
+            .HideSelection = _hideSelection
+            ' Links are detected only for rich text sources, which are re-enabled below. All other
+            ' sources show plain, unlinked text.
+            .DetectUrls = False
+
+            'set text
+            Select Case _printSource.SourceType
+                Case C_Print_Source.SrcType.None
+                    .Text = ""
+                Case C_Print_Source.SrcType.Richtextbox
+                    .DetectUrls = True
+                    ' Rich text sources keep their own formatting. The font is not replaced.
+                    .Rtf = _printSource.Text.Rtf
+                Case C_Print_Source.SrcType.Textbox, _
+                C_Print_Source.SrcType.ExtendedListbox, _
+                C_Print_Source.SrcType.Treeview, _
+                C_Print_Source.SrcType.Listbox
+                    ' Plain sources take the font of the control they came from, so the preview
+                    ' looks like the source.
+                    .Font = _printSource.ControlFont
+                    .Rtf = _printSource.Text.Rtf
+                ' Any source type not listed leaves the box empty, the same as None.
+                Case Else
+                    .Text = ""
+            End Select
+        End With
+
+        lblPleaseWait.Visible = False
+    End Sub
+
+#End Region
+
+    'public methods
+    Public Sub Go(ByVal prtSource As C_Print_Source)
+        ' Stores the source before showing the window modally. The text is loaded from it on
+        ' Shown.
+        _printSource = prtSource
+        Me.ShowDialog()
+    End Sub
+
+    'the print window hot key event
+    Private Sub F_PrintWindow_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+        'ctrl + t activates and deactivates the tooltips
+        If e.Control AndAlso e.KeyCode = Keys.T Then
+            ' Toggles the tooltips for this window. The new state also updates the field read back
+            ' through TooltipsActive.
+            _tooltipsActive = Not _tooltipsActive
+            tlpToolTips.Active = _tooltipsActive
+        End If
+    End Sub
+
+End Class
