@@ -395,7 +395,8 @@ Public Class C_Extended_Listbox
             tagIndexValues(i) = i.ToString()
         Next
 
-        BubbleSort(arrayValuesToSort, tagIndexValues)
+        Dim stringSort As New belneza_bubblesort.C_String_Sort_ASC
+        stringSort.Sort(arrayValuesToSort, tagIndexValues)
 
         Dim startIndex, endIndex, incDec As Integer
         ' Descending order reads the ascending permutation backwards instead of sorting a second
