@@ -1,0 +1,41 @@
+' STAND-IN: a small replacement for the outside RichTextBoxPrintCtrl control, which is not to be
+' had here. It keeps only what Print_Window calls: a RichTextBox that prints its text a page at a
+' time. It draws with the page's Graphics, so it works under Mono; each line is drawn in the font
+' of its first character, and a line too wide for the margins is cut at the right margin.
+Imports System.Drawing.Printing
+
+''' <summary>
+''' A RichTextBox that prints its own text.
+''' </summary>
+Public Class RichTextBoxPrintCtrl
+   Inherits RichTextBox
+
+   ''' <summary>
+   ''' Draws the text from charFrom on one page, inside e.MarginBounds, and returns the index of the
+   ''' first character that did not fit, or charTo when all of it did.
+   ''' </summary>
+   Public Function Print(ByVal charFrom As Integer, ByVal charTo As Integer, ByVal e As PrintPageEventArgs) As Integer
+      Dim rBounds As Rectangle = e.MarginBounds
+      Dim sngTop As Single = rBounds.Top
+      Dim iSaveStart As Integer = SelectionStart
+      Dim iSaveLength As Integer = SelectionLength
+      Dim tText As String = Text
+      e.Graphics.SetClip(rBounds)
+      Dim iNext As Integer = charFrom
+      Do While iNext < charTo
+         Dim iLineEnd As Integer = tText.IndexOf(vbLf, iNext)
+         If iLineEnd < 0 OrElse iLineEnd > charTo Then iLineEnd = charTo
+         Dim tLine As String = tText.Substring(iNext, iLineEnd - iNext).TrimEnd(CChar(vbCr))
+         [Select](iNext, 0)
+         Dim fntLine As Font = If(SelectionFont, Font)
+         Dim sngHeight As Single = fntLine.GetHeight(e.Graphics)
+         ' A line that does not fit goes to the next page, unless it is the first of this one.
+         If sngTop + sngHeight > rBounds.Bottom AndAlso sngTop > rBounds.Top Then Exit Do
+         e.Graphics.DrawString(tLine, fntLine, Brushes.Black, rBounds.Left, sngTop)
+         sngTop += sngHeight
+         iNext = Math.Min(iLineEnd + 1, charTo)
+      Loop
+      [Select](iSaveStart, iSaveLength)
+      Return iNext
+   End Function
+End Class
