@@ -158,7 +158,7 @@ Public Class BLL_Banks
    ''' <summary>
    ''' An out-of-range index returns Nothing instead of throwing. An out-of-range set is ignored.
    ''' </summary>
-   Public Property Item(ByVal Index As Int32) As BLL_Bank
+   Default Public Property Item(ByVal Index As Int32) As BLL_Bank
       Get
          Try
             Return DirectCast(List.Item(Index), BLL_Bank)

@@ -159,7 +159,7 @@ Public Class BLL_Depositors
    ''' <summary>
    ''' An out-of-range index returns Nothing, and an out-of-range set is ignored.
    ''' </summary>
-   Public Property Item(ByVal Index As Int32) As BLL_Depositor
+   Default Public Property Item(ByVal Index As Int32) As BLL_Depositor
       Get
          Try
             Return DirectCast(List.Item(Index), BLL_Depositor)

@@ -80,7 +80,7 @@ Partial Class F_Banks
         Me.txtRoutingNumber.TabIndex = 1
         Me.txtRoutingNumber.belnezaDecimalPoint = False
         Me.txtRoutingNumber.belnezaHighlightText = True
-        Me.txtRoutingNumber.belnezaKeyStrokes = selsaRio.ExtendedTextbox.KeystrokeOption.SpecifiedOnly
+        Me.txtRoutingNumber.belnezaKeyStrokes = selsaRio.ExtendedTextbox.KeystrokeOption.NumbersOnly
         Me.txtRoutingNumber.belnezaMinusSign = False
         Me.txtRoutingNumber.belnezaThousandsSeparator = False
         Me.txtRoutingNumber.belnezaTrimSpaces = True
@@ -127,7 +127,7 @@ Partial Class F_Banks
         Me.txtName.TabIndex = 0
         Me.txtName.belnezaDecimalPoint = True
         Me.txtName.belnezaHighlightText = True
-        Me.txtName.belnezaKeyStrokes = selsaRio.ExtendedTextbox.KeystrokeOption.AllowAllKeys
+        Me.txtName.belnezaKeyStrokes = selsaRio.ExtendedTextbox.KeystrokeOption.All
         Me.txtName.belnezaMinusSign = True
         Me.txtName.belnezaThousandsSeparator = True
         Me.txtName.belnezaTrimSpaces = True

@@ -190,7 +190,7 @@ Partial Class F_DepositSlip
         Me.txtCurrency.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtCurrency.belnezaDecimalPoint = True
         Me.txtCurrency.belnezaHighlightText = True
-        Me.txtCurrency.belnezaKeyStrokes = selsaRio.ExtendedTextbox.KeystrokeOption.belnezaNumeric
+        Me.txtCurrency.belnezaKeyStrokes = selsaRio.ExtendedTextbox.KeystrokeOption.NumbersOnly
         Me.txtCurrency.belnezaMinusSign = False
         Me.txtCurrency.belnezaThousandsSeparator = False
         Me.txtCurrency.belnezaTrimSpaces = False
@@ -215,7 +215,7 @@ Partial Class F_DepositSlip
         Me.txtCoins.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtCoins.belnezaDecimalPoint = True
         Me.txtCoins.belnezaHighlightText = True
-        Me.txtCoins.belnezaKeyStrokes = selsaRio.ExtendedTextbox.KeystrokeOption.belnezaNumeric
+        Me.txtCoins.belnezaKeyStrokes = selsaRio.ExtendedTextbox.KeystrokeOption.NumbersOnly
         Me.txtCoins.belnezaMinusSign = False
         Me.txtCoins.belnezaThousandsSeparator = False
         Me.txtCoins.belnezaTrimSpaces = False
@@ -242,7 +242,7 @@ Partial Class F_DepositSlip
         Me.txtCash.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtCash.belnezaDecimalPoint = True
         Me.txtCash.belnezaHighlightText = True
-        Me.txtCash.belnezaKeyStrokes = selsaRio.ExtendedTextbox.KeystrokeOption.belnezaFull
+        Me.txtCash.belnezaKeyStrokes = selsaRio.ExtendedTextbox.KeystrokeOption.All
         Me.txtCash.belnezaMinusSign = True
         Me.txtCash.belnezaThousandsSeparator = True
         Me.txtCash.belnezaTrimSpaces = False
@@ -268,7 +268,7 @@ Partial Class F_DepositSlip
         Me.txtTotalChecks.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtTotalChecks.belnezaDecimalPoint = True
         Me.txtTotalChecks.belnezaHighlightText = True
-        Me.txtTotalChecks.belnezaKeyStrokes = selsaRio.ExtendedTextbox.KeystrokeOption.belnezaFull
+        Me.txtTotalChecks.belnezaKeyStrokes = selsaRio.ExtendedTextbox.KeystrokeOption.All
         Me.txtTotalChecks.belnezaMinusSign = True
         Me.txtTotalChecks.belnezaThousandsSeparator = True
         Me.txtTotalChecks.belnezaTrimSpaces = False
@@ -294,7 +294,7 @@ Partial Class F_DepositSlip
         Me.txtItems.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtItems.belnezaDecimalPoint = True
         Me.txtItems.belnezaHighlightText = True
-        Me.txtItems.belnezaKeyStrokes = selsaRio.ExtendedTextbox.KeystrokeOption.belnezaFull
+        Me.txtItems.belnezaKeyStrokes = selsaRio.ExtendedTextbox.KeystrokeOption.All
         Me.txtItems.belnezaMinusSign = True
         Me.txtItems.belnezaThousandsSeparator = True
         Me.txtItems.belnezaTrimSpaces = False
@@ -318,7 +318,7 @@ Partial Class F_DepositSlip
         Me.txtCashBack.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtCashBack.belnezaDecimalPoint = True
         Me.txtCashBack.belnezaHighlightText = True
-        Me.txtCashBack.belnezaKeyStrokes = selsaRio.ExtendedTextbox.KeystrokeOption.belnezaNumeric
+        Me.txtCashBack.belnezaKeyStrokes = selsaRio.ExtendedTextbox.KeystrokeOption.NumbersOnly
         Me.txtCashBack.belnezaMinusSign = False
         Me.txtCashBack.belnezaThousandsSeparator = False
         Me.txtCashBack.belnezaTrimSpaces = False
@@ -345,7 +345,7 @@ Partial Class F_DepositSlip
         Me.txtTotal.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtTotal.belnezaDecimalPoint = True
         Me.txtTotal.belnezaHighlightText = True
-        Me.txtTotal.belnezaKeyStrokes = selsaRio.ExtendedTextbox.KeystrokeOption.belnezaFull
+        Me.txtTotal.belnezaKeyStrokes = selsaRio.ExtendedTextbox.KeystrokeOption.All
         Me.txtTotal.belnezaMinusSign = True
         Me.txtTotal.belnezaThousandsSeparator = True
         Me.txtTotal.belnezaTrimSpaces = False
@@ -371,7 +371,7 @@ Partial Class F_DepositSlip
         Me.txtSubtotal.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtSubtotal.belnezaDecimalPoint = True
         Me.txtSubtotal.belnezaHighlightText = True
-        Me.txtSubtotal.belnezaKeyStrokes = selsaRio.ExtendedTextbox.KeystrokeOption.belnezaFull
+        Me.txtSubtotal.belnezaKeyStrokes = selsaRio.ExtendedTextbox.KeystrokeOption.All
         Me.txtSubtotal.belnezaMinusSign = True
         Me.txtSubtotal.belnezaThousandsSeparator = True
         Me.txtSubtotal.belnezaTrimSpaces = False

@@ -66,7 +66,7 @@ Partial Class F_Depositors
         Me.txtAccountNumber.TabIndex = 3
         Me.txtAccountNumber.belnezaDecimalPoint = False
         Me.txtAccountNumber.belnezaHighlightText = True
-        Me.txtAccountNumber.belnezaKeyStrokes = selsaRio.ExtendedTextbox.KeystrokeOption.Numeric_Positive
+        Me.txtAccountNumber.belnezaKeyStrokes = selsaRio.ExtendedTextbox.KeystrokeOption.NumbersOnly
         Me.txtAccountNumber.belnezaMinusSign = False
         Me.txtAccountNumber.belnezaThousandsSeparator = False
         Me.txtAccountNumber.belnezaTrimSpaces = False
@@ -116,7 +116,7 @@ Partial Class F_Depositors
         Me.txtName.TabIndex = 0
         Me.txtName.belnezaDecimalPoint = True
         Me.txtName.belnezaHighlightText = True
-        Me.txtName.belnezaKeyStrokes = selsaRio.ExtendedTextbox.KeystrokeOption.None
+        Me.txtName.belnezaKeyStrokes = selsaRio.ExtendedTextbox.KeystrokeOption.All
         Me.txtName.belnezaMinusSign = True
         Me.txtName.belnezaThousandsSeparator = True
         Me.txtName.belnezaTrimSpaces = True

@@ -19,7 +19,7 @@ Public Class RichTextBoxPrintCtrl
       Dim sngTop As Single = rBounds.Top
       Dim iSaveStart As Integer = SelectionStart
       Dim iSaveLength As Integer = SelectionLength
-      Dim tText As String = Text
+      Dim tText As String = Text.Replace(vbCrLf, vbLf)
       e.Graphics.SetClip(rBounds)
       Dim iNext As Integer = charFrom
       Do While iNext < charTo

@@ -38,6 +38,26 @@ Friend Module ModalDriver
    End Function
 
    ''' <summary>
+   ''' Checks the text of the open message box and answers it with the button ButtonText.
+   ''' </summary>
+   Friend Function OnMessage(ByVal Message As String, ByVal ButtonText As String) As Func(Of Boolean)
+      Return OnOpen(Of Form)(Function(f) MessageText(f) IsNot Nothing,
+                             Sub(f)
+                                Assert.Equal(Message, MessageText(f))
+                                ClickButton(f, ButtonText)
+                             End Sub)
+   End Function
+
+   ''' <summary>
+   ''' The message of a message box of Mono's, or Nothing for any other window.
+   ''' </summary>
+   Private Function MessageText(ByVal Window As Form) As String
+      Dim fldText As Reflection.FieldInfo = Window.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+      If fldText Is Nothing Then Return Nothing
+      Return CStr(fldText.GetValue(Window))
+   End Function
+
+   ''' <summary>
    ''' Waits until Condition holds, for work that a window does by itself.
    ''' </summary>
    Friend Function WaitUntil(ByVal Condition As Func(Of Boolean)) As Func(Of Boolean)
@@ -72,6 +92,13 @@ Friend Module ModalDriver
    ''' </summary>
    Friend Sub PressKey(ByVal Target As Control, ByVal Keys As Keys)
       GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Target, {New KeyEventArgs(Keys)})
+   End Sub
+
+   ''' <summary>
+   ''' Raises LostFocus on Target, as moving to another control does.
+   ''' </summary>
+   Friend Sub LoseFocus(ByVal Target As Control)
+      GetType(Control).GetMethod("OnLostFocus", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Target, {EventArgs.Empty})
    End Sub
 
    ''' <summary>
