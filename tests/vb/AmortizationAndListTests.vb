@@ -48,11 +48,6 @@ Public Class AmortizationAndListTests
       Return rtbSchedule
    End Function
 
-   Private Function CloseIt(ByVal Window As Form) As Boolean
-      Window.Close()
-      Return True
-   End Function
-
    <Fact>
    Public Sub ViewShowsTheScheduleDownToNothing()
       Dim atrLines() As String = Schedule("Beginning of month", "01/15/2027", True, False).Lines
@@ -164,11 +159,19 @@ Public Class AmortizationAndListTests
       Dim tLog As String = Path.Combine(tFolder, "myOwn10-Key Update.log")
       File.Delete(tLog)
       moVB6.CheckForUpdateNow(tFolder)
+      WaitForLines(tLog, 1)
       moVB6.CheckForUpdateSilent(tFolder.TrimEnd(Path.DirectorySeparatorChar))
+      WaitForLines(tLog, 2)
+      Assert.Equal({"/checknow", "/silent"}, File.ReadAllLines(tLog).Select(Function(l) l.Substring(20)))
+   End Sub
+
+   ''' <summary>
+   ''' Waits, up to 30 seconds, until the updater has written Count lines to its log.
+   ''' </summary>
+   Private Sub WaitForLines(ByVal Log As String, ByVal Count As Integer)
       Dim dtLimit As Date = Now.AddSeconds(30)
-      Do Until File.Exists(tLog) AndAlso File.ReadAllLines(tLog).Length >= 2 OrElse Now > dtLimit
+      Do Until File.Exists(Log) AndAlso File.ReadAllLines(Log).Length >= Count OrElse Now > dtLimit
          Threading.Thread.Sleep(200)
       Loop
-      Assert.Equal({"/checknow", "/silent"}, File.ReadAllLines(tLog).Select(Function(l) l.Substring(20)).OrderBy(Function(a) a))
    End Sub
 End Class

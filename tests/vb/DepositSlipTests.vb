@@ -41,11 +41,6 @@ Public Class DepositSlipTests
       Return Array.FindIndex(Lines, Function(l) l.EndsWith("DEPOSIT SLIP Pg " & Page))
    End Function
 
-   Private Function CloseIt(ByVal Window As Form) As Boolean
-      Window.Close()
-      Return True
-   End Function
-
    <Fact>
    Public Sub ViewShowsTheSlipForTheTapesChecksAndCash()
       moData.AddBank("First Bank", "111000025", "1 Main St" & vbCrLf & "Springfield")

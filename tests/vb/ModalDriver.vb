@@ -64,6 +64,13 @@ Friend Module ModalDriver
       Return Condition
    End Function
 
+   ''' <summary>
+   ''' A step that only closes the window it waited for.
+   ''' </summary>
+   Friend Sub CloseIt(ByVal Window As Form)
+      Window.Close()
+   End Sub
+
    Friend Sub Click(ByVal Button As Button)
       Button.BeginInvoke(New Action(AddressOf Button.PerformClick))
    End Sub

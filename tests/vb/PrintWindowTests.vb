@@ -9,11 +9,6 @@ Public Class PrintWindowTests
       Return rtbDocument
    End Function
 
-   Private Function CloseIt(ByVal Window As Form) As Boolean
-      Window.Close()
-      Return True
-   End Function
-
    <Fact>
    Public Sub ShowsARichTextSourceReadOnly()
       Dim rtbSource As RichTextBox = Document(3)
