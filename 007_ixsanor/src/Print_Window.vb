@@ -85,6 +85,9 @@ Public Class Print_Window
 
     Private Sub Preview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Preview.Click
         _printDocument.DocumentName = _documentName
+        ' Each job starts from a plain print controller: under Mono the preview and the print
+        ' dialog each keep the one that the other left on the document.
+        _printDocument.PrintController = New StandardPrintController
         With _printPreviewDialog
             ' Opens the preview maximized so a full page fits on screen.
             .WindowState = FormWindowState.Maximized
@@ -96,6 +99,7 @@ Public Class Print_Window
     Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
         'Give printDocument a value and show the print dialog.
         _printDialog.Document = _printDocument
+        _printDocument.PrintController = New StandardPrintController
         ' Prints only when the user confirms the dialog. Cancel prints nothing.
         If _printDialog.ShowDialog = Windows.Forms.DialogResult.OK Then _printDocument.Print()
         rtbText.Focus()

@@ -3,10 +3,48 @@ Imports System.IO
 Imports ixsanor
 
 Public Class PrintWindowTests
+   ''' <summary>
+   ''' Lines of 70 characters of 10-pt Courier: 420 points, which fit between 1-inch margins on
+   ''' Letter and on A4.
+   ''' </summary>
    Private Function Document(ByVal Lines As Integer) As RichTextBox
       Dim rtbDocument As New RichTextBox With {.Font = New Font("Courier New", 10)}
-      rtbDocument.Text = String.Join(vbLf, Enumerable.Range(1, Lines).Select(Function(i) "Line " & i))
+      rtbDocument.Text = String.Join(vbLf, Enumerable.Range(1, Lines).Select(Function(i) DocumentLine(i)))
       Return rtbDocument
+   End Function
+
+   Private Function DocumentLine(ByVal Number As Integer) As String
+      Return "Line " & Number.ToString("000") & ": " & New String("-"c, 52) & " end " & Number.ToString("000")
+   End Function
+
+   ''' <summary>
+   ''' What a command prints, such as pdftotext or lpstat.
+   ''' </summary>
+   Private Function Run(ByVal Command As String, ByVal Arguments As String) As String
+      Dim prcRun As Process = Process.Start(New ProcessStartInfo(Command, Arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+      Dim tOutput As String = prcRun.StandardOutput.ReadToEnd()
+      prcRun.WaitForExit()
+      Return tOutput
+   End Function
+
+   ''' <summary>
+   ''' The number of the newest job that the PDF printer has taken.
+   ''' </summary>
+   Private Function LastJob() As Integer
+      Return Run("lpstat", "-W all -o PDF").Split(CChar(vbLf)).Where(Function(l) l.StartsWith("PDF-")).Select(Function(l) CInt(l.Substring(4, l.IndexOf(" "c) - 4))).DefaultIfEmpty(0).Max()
+   End Function
+
+   ''' <summary>
+   ''' A step that finds the open preview showing at least 3 pages, and no new job at the printer.
+   ''' </summary>
+   Private Function PreviewShowsPagesAndPrintsNothing(ByVal Job As Func(Of Integer)) As Func(Of Boolean)
+      Return OnForm(Of PrintPreviewDialog)(
+         Sub(d)
+            Dim apiPages As Array = CType(GetType(PrintPreviewControl).GetField("page_infos", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(d.PrintPreviewControl), Array)
+            Assert.True(apiPages IsNot Nothing AndAlso apiPages.Length >= 3, "The preview shows too few pages")
+            Assert.Equal(Job(), LastJob())
+            d.Close()
+         End Sub)
    End Function
 
    <Fact>
@@ -57,21 +95,59 @@ Public Class PrintWindowTests
    End Sub
 
    <Fact>
-   Public Sub PrintWritesThePagesToThePrinter()
+   Public Sub PrintWritesEveryLineWholeWithinTheMargins()
       Dim tFolder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
       Dim dtStart As Date = Now.AddSeconds(-1)
-      Dim iPages As Integer = 0
+      Dim tPdf As String = Nothing
       Dim prnt_window As New Print_Window
       Drive(Sub() prnt_window.Go(New C_Print_Source(Document(150))),
+            OnForm(Of Print_Window)(Sub(f) Click(f.btnPrint)),
+            OnDialog("Print", Sub(d) ClickButton(d, "OK")),
+            WaitUntil(Function()
+                         tPdf = If(Directory.Exists(tFolder), Directory.GetFiles(tFolder, "*.pdf").FirstOrDefault(Function(p) File.GetLastWriteTime(p) >= dtStart), Nothing)
+                         ' Once the printer has no job left, the PDF is whole.
+                         Return tPdf IsNot Nothing AndAlso Run("lpstat", "-o PDF") = ""
+                      End Function),
+            OnForm(Of Print_Window)(AddressOf CloseIt))
+      Dim atrPrinted() As String = Run("pdftotext", "-layout """ & tPdf & """ -").Split({vbLf, vbFormFeed}, StringSplitOptions.None).Select(Function(l) l.Trim()).ToArray()
+      For iX As Integer = 1 To 150
+         Assert.Contains(DocumentLine(iX), atrPrinted)
+      Next
+      ' The first word stands 1 inch, 72 points, from the top and left edges of the page, and no word
+      ' runs past the right margin, 1 inch from the right edge.
+      Dim tWords As String = Run("pdftotext", "-bbox """ & tPdf & """ -")
+      Dim mtcFirstWord As Text.RegularExpressions.Match = Text.RegularExpressions.Regex.Match(tWords, "<word xMin=""([0-9.]+)"" yMin=""([0-9.]+)""")
+      Assert.InRange(CDbl(mtcFirstWord.Groups(1).Value), 69, 75)
+      Assert.InRange(CDbl(mtcFirstWord.Groups(2).Value), 69, 75)
+      Dim dRightMargin As Double = CDbl(Text.RegularExpressions.Regex.Match(tWords, "<page width=""([0-9.]+)""").Groups(1).Value) - 72
+      Assert.InRange(Text.RegularExpressions.Regex.Matches(tWords, "xMax=""([0-9.]+)""").Cast(Of Text.RegularExpressions.Match)().Max(Function(m) CDbl(m.Groups(1).Value)), 0, dRightMargin + 3)
+   End Sub
+
+   <Fact>
+   Public Sub PreviewAndPrintEachDoTheirOwnJobInAnyOrder()
+      Dim iJob As Integer = LastJob()
+      Dim prnt_window As New Print_Window
+      Drive(Sub() prnt_window.Go(New C_Print_Source(Document(150))),
+            OnForm(Of Print_Window)(Sub(f) Click(f.Preview)),
+            PreviewShowsPagesAndPrintsNothing(Function() iJob),
+            OnForm(Of Print_Window)(Sub(f) Click(f.btnPrint)),
+            OnDialog("Print", Sub(d) ClickButton(d, "OK")),
+            WaitUntil(Function() LastJob() > iJob),
             OnForm(Of Print_Window)(
                Sub(f)
-                  AddHandler f._printDocument.PrintPage, Sub(s, e) iPages += 1
-                  Click(f.btnPrint)
+                  Assert.Equal(iJob + 1, LastJob())
+                  iJob += 1
+                  Click(f.Preview)
                End Sub),
+            PreviewShowsPagesAndPrintsNothing(Function() iJob),
+            OnForm(Of Print_Window)(Sub(f) Click(f.btnPrint)),
             OnDialog("Print", Sub(d) ClickButton(d, "OK")),
-            WaitUntil(Function() Directory.Exists(tFolder) AndAlso Directory.GetFiles(tFolder, "*.pdf").Any(Function(p) File.GetLastWriteTime(p) >= dtStart)),
-            OnForm(Of Print_Window)(AddressOf CloseIt))
-      Assert.True(iPages >= 3, iPages & " pages")
+            WaitUntil(Function() LastJob() > iJob),
+            OnForm(Of Print_Window)(
+               Sub(f)
+                  Assert.Equal(iJob + 1, LastJob())
+                  f.Close()
+               End Sub))
    End Sub
 
    <Fact>
