@@ -52,7 +52,8 @@ Public Class F_Banks
         With moBank
             .Name = Me.txtName.Text
             .RoutingNumber = Me.txtRoutingNumber.Text
-            .Address = Me.txtAddress.Text.Trim
+            ' AddressArray splits on CrLf, while under Mono a typed line ends in LF alone.
+            .Address = String.Join(vbCrLf, Me.txtAddress.Lines).Trim
         End With
         Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()

@@ -58,7 +58,8 @@ Public Class F_Depositors
         .AccountType = AccountType.Savings
       End If
       .AccountNumber = txtAccountNumber.Text
-      .Address = txtAddress.Text.Trim
+      ' AddressArray splits on CrLf, while under Mono a typed line ends in LF alone.
+      .Address = String.Join(vbCrLf, txtAddress.Lines).Trim
     End With
 
     Me.DialogResult = DialogResult.OK

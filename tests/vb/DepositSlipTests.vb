@@ -142,7 +142,7 @@ Public Class DepositSlipTests
                   Assert.Equal("Add Bank", f.Text)
                   f.txtName.Text = "Zeta Bank"
                   f.txtRoutingNumber.Text = "111000025"
-                  f.txtAddress.Text = "1 Main St" & vbCrLf & "Springfield"
+                  f.txtAddress.Text = "1 Main St" & vbLf & "Springfield"
                   Click(f.btnOK)
                End Sub),
             OnForm(Of F_DepositSlip)(Sub(f) Click(f.btnBankAdd)),
@@ -191,7 +191,7 @@ Public Class DepositSlipTests
                   f.txtName.Text = "Bob Jones"
                   f.rdoSavings.Checked = True
                   f.txtAccountNumber.Text = "987654"
-                  f.txtAddress.Text = "3 Oak Ave"
+                  f.txtAddress.Text = "3 Oak Ave" & vbLf & "Suite 2"
                   Click(f.btnOK)
                End Sub),
             OnForm(Of F_DepositSlip)(Sub(f) Click(f.btnDepositorAdd)),
@@ -212,7 +212,7 @@ Public Class DepositSlipTests
             OnForm(Of F_Depositors)(
                Sub(f)
                   Assert.True(f.rdoSavings.Checked)
-                  Assert.Equal("3 Oak Ave", f.txtAddress.Text)
+                  Assert.Equal("3 Oak Ave" & vbCrLf & "Suite 2", f.txtAddress.Text)
                   f.rdoChecking.Checked = True
                   Click(f.btnOK)
                End Sub),
@@ -230,6 +230,45 @@ Public Class DepositSlipTests
       Assert.Equal("Bob Jones", ilDepositors(0).Name)
       Assert.Equal(AccountType.Checking, ilDepositors(0).AccountType)
       Assert.Equal("987654", ilDepositors(0).AccountNumber)
+      Assert.Equal({"3 Oak Ave", "Suite 2"}, ilDepositors(0).AddressArray)
+   End Sub
+
+   <Fact>
+   Public Sub AddressesTypedInTheFormsStandALineARowOnTheSlip()
+      Dim atrSlip() As String = Nothing
+      Drive(ShowSlip(Checks(1)),
+            OnForm(Of F_DepositSlip)(Sub(f) Click(f.btnBankAdd)),
+            OnForm(Of F_Banks)(
+               Sub(f)
+                  f.txtName.Text = "Second National Bank"
+                  f.txtRoutingNumber.Text = "021000021"
+                  ' Typing Enter in the box under Mono ends a line with LF alone.
+                  f.txtAddress.Text = String.Join(vbLf, "100 Main Street", "Suite 200", "Springfield, IL 62701", "USA")
+                  Click(f.btnOK)
+               End Sub),
+            OnForm(Of F_DepositSlip)(Sub(f) Click(f.btnDepositorAdd)),
+            OnForm(Of F_Depositors)(
+               Sub(f)
+                  f.txtName.Text = "Zed Doe"
+                  f.txtAccountNumber.Text = "123456789"
+                  f.txtAddress.Text = "12 Elm Road" & vbLf & "Shelbyville, IL 62565"
+                  Click(f.btnOK)
+               End Sub),
+            OnForm(Of F_DepositSlip)(Sub(f) Click(f.btnView)),
+            OnForm(Of Print_Window)(
+               Sub(f)
+                  atrSlip = SlipLines(f)
+                  f.Close()
+               End Sub),
+            OnForm(Of F_DepositSlip)(AddressOf CloseIt))
+
+      ' The bank's first three address lines only.
+      Dim iBank As Integer = Array.IndexOf(atrSlip, "Second National Bank")
+      Assert.Equal({"100 Main Street", "Suite 200", "Springfield, IL 62701"}, atrSlip.Skip(iBank + 1).Take(3))
+      Assert.DoesNotContain("USA", atrSlip)
+      ' On the bottom slip each address line has its own row, and the amounts start at column 40.
+      Assert.Contains(atrSlip, Function(l) l.StartsWith("12 Elm Road".PadRight(39) & "Currency:"))
+      Assert.Contains(atrSlip, Function(l) l.StartsWith("Shelbyville, IL 62565".PadRight(39) & "Coins:"))
    End Sub
 
    <Fact>
