@@ -66,6 +66,7 @@ Public Class C_VB6_Interop
          .TooltipsActive = mbTooltipsActive
          .StartNow()
          mbTooltipsActive = .TooltipsActive
+         .Dispose()
       End With
    End Sub
    Public Sub ShowAmortization( _
@@ -88,6 +89,7 @@ Public Class C_VB6_Interop
          .StartNow()
       End With
       mbTooltipsActive = laf_AmortizeLoan.TooltipsActive
+      laf_AmortizeLoan.Dispose()
    End Sub
    Public Sub ShowHelp(ByVal Topic As String)
       ' The help file must sit in the common data folder. If it is missing, nothing is shown and
@@ -119,6 +121,7 @@ Public Class C_VB6_Interop
          .DocumentName = "myOwn10-Key List"
          .Go(cps)
          mbTooltipsActive = .TooltipsActive
+         .Dispose()
       End With
    End Sub
 #End Region

@@ -189,6 +189,7 @@ Partial Public Class F_AmortizeLoan
             .DocumentName = "myOwn10-Key Loan Amortization"
             .Go(printSource)
             tlpToolTips.Active = .TooltipsActive
+            .Dispose()
         End With
         view = Nothing
 

@@ -147,6 +147,7 @@ Public Class F_DepositSlip
 
         'Save tooltip status from the banks form in case user manually toggled it
         Me.tlpTooltips.Active = ifBanks.TooltipsActive
+        ifBanks.Dispose()
         Me.dtbDepositDate.Tooltips_Active = Me.tlpTooltips.Active
 
         'Return focus to the tape
@@ -198,6 +199,7 @@ Public Class F_DepositSlip
 
             'Save tooltip status from the banks form in case user manually toggled it
             Me.tlpTooltips.Active = ifBanks.TooltipsActive
+            ifBanks.Dispose()
             Me.dtbDepositDate.Tooltips_Active = Me.tlpTooltips.Active
         Else
             Beep()
@@ -278,6 +280,7 @@ Public Class F_DepositSlip
 
         'Save tooltip status from the depositors form in case user manually toggled it
         Me.tlpTooltips.Active = ifDepositors.TooltipsActive
+        ifDepositors.Dispose()
         Me.dtbDepositDate.Tooltips_Active = Me.tlpTooltips.Active
 
         'Return focus to the tape
@@ -329,6 +332,7 @@ Public Class F_DepositSlip
 
             'Save tooltip status from the depositors form in case user manually toggled it
             Me.tlpTooltips.Active = ifDepositors.TooltipsActive
+            ifDepositors.Dispose()
             Me.dtbDepositDate.Tooltips_Active = Me.tlpTooltips.Active
         Else
             Beep()
@@ -410,6 +414,7 @@ Public Class F_DepositSlip
                 'Cache the tooltips status
                 Me.tlpTooltips.Active = .TooltipsActive
                 Me.dtbDepositDate.Tooltips_Active = Me.tlpTooltips.Active
+                .Dispose()
             End With
 
         End If

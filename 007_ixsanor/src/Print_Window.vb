@@ -65,6 +65,7 @@ Public Class Print_Window
                 End If
                 _lastSavePath = .FileName
             End If
+            .Dispose()
         End With
 
         rtbText.Focus()
@@ -462,6 +463,10 @@ Public Class Print_Window
         _printSetupDialog = New PageSetupDialog
         _printDialog = New PrintDialog
         _printPreviewDialog = New PrintPreviewDialog
+        ' Each click opens these again, so they are disposed with the window's components.
+        components.Add(_printSetupDialog)
+        components.Add(_printDialog)
+        components.Add(_printPreviewDialog)
 
         'Attach the print document to the page setup and print dialog.
         'setup dialog apperarnces

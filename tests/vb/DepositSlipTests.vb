@@ -233,34 +233,47 @@ Public Class DepositSlipTests
       Assert.Equal({"3 Oak Ave", "Suite 2"}, ilDepositors(0).AddressArray)
    End Sub
 
+   ''' <summary>
+   ''' The steps that add a bank and a depositor through their forms, with each address typed as
+   ''' under Mono, where Enter ends a line with LF alone, then press View. Seen gets each window.
+   ''' </summary>
+   Private Function AddBankAndDepositorThenView(ByVal BankAddress() As String, ByVal DepositorAddress() As String, ByVal Seen As Action(Of Form)) As Func(Of Boolean)()
+      Return {OnForm(Of F_DepositSlip)(
+                 Sub(f)
+                    Seen(f)
+                    Click(f.btnBankAdd)
+                 End Sub),
+              OnForm(Of F_Banks)(
+                 Sub(f)
+                    Seen(f)
+                    f.txtName.Text = "Second National Bank"
+                    f.txtRoutingNumber.Text = "021000021"
+                    f.txtAddress.Text = String.Join(vbLf, BankAddress)
+                    Click(f.btnOK)
+                 End Sub),
+              OnForm(Of F_DepositSlip)(Sub(f) Click(f.btnDepositorAdd)),
+              OnForm(Of F_Depositors)(
+                 Sub(f)
+                    Seen(f)
+                    f.txtName.Text = "Zed Doe"
+                    f.txtAccountNumber.Text = "123456789"
+                    f.txtAddress.Text = String.Join(vbLf, DepositorAddress)
+                    Click(f.btnOK)
+                 End Sub),
+              OnForm(Of F_DepositSlip)(Sub(f) Click(f.btnView))}
+   End Function
+
    <Fact>
    Public Sub AddressesTypedInTheFormsStandALineARowOnTheSlip()
       Dim atrSlip() As String = Nothing
       Drive(ShowSlip(Checks(1)),
-            OnForm(Of F_DepositSlip)(Sub(f) Click(f.btnBankAdd)),
-            OnForm(Of F_Banks)(
-               Sub(f)
-                  f.txtName.Text = "Second National Bank"
-                  f.txtRoutingNumber.Text = "021000021"
-                  ' Typing Enter in the box under Mono ends a line with LF alone.
-                  f.txtAddress.Text = String.Join(vbLf, "100 Main Street", "Suite 200", "Springfield, IL 62701", "USA")
-                  Click(f.btnOK)
-               End Sub),
-            OnForm(Of F_DepositSlip)(Sub(f) Click(f.btnDepositorAdd)),
-            OnForm(Of F_Depositors)(
-               Sub(f)
-                  f.txtName.Text = "Zed Doe"
-                  f.txtAccountNumber.Text = "123456789"
-                  f.txtAddress.Text = "12 Elm Road" & vbLf & "Shelbyville, IL 62565"
-                  Click(f.btnOK)
-               End Sub),
-            OnForm(Of F_DepositSlip)(Sub(f) Click(f.btnView)),
+            AddBankAndDepositorThenView({"100 Main Street", "Suite 200", "Springfield, IL 62701", "USA"}, {"12 Elm Road", "Shelbyville, IL 62565"}, Sub(f) Return).Concat({
             OnForm(Of Print_Window)(
                Sub(f)
                   atrSlip = SlipLines(f)
                   f.Close()
                End Sub),
-            OnForm(Of F_DepositSlip)(AddressOf CloseIt))
+            OnForm(Of F_DepositSlip)(AddressOf CloseIt)}).ToArray())
 
       ' The bank's first three address lines only.
       Dim iBank As Integer = Array.IndexOf(atrSlip, "Second National Bank")
@@ -297,6 +310,34 @@ Public Class DepositSlipTests
             OnForm(Of F_DepositSlip)(AddressOf CloseIt))
       Assert.False(IO.File.Exists(moData.BanksFile))
       Assert.False(IO.File.Exists(moData.DepositorsFile))
+   End Sub
+
+   <Fact>
+   Public Sub EveryWindowIsDisposedOnceClosed()
+      Dim lstWindows As New List(Of Form)
+      Dim Keep As Action(Of Form) = Sub(f)
+                                       If Not lstWindows.Contains(f) Then lstWindows.Add(f)
+                                    End Sub
+      Drive(ShowSlip(Checks(1)),
+            AddBankAndDepositorThenView({"1 Main St"}, {"2 Elm St"}, Keep).Concat({
+            OnForm(Of Print_Window)(
+               Sub(f)
+                  Keep(f)
+                  Click(f.Preview)
+               End Sub),
+            OnForm(Of PrintPreviewDialog)(
+               Sub(f)
+                  Keep(f)
+                  f.Close()
+               End Sub),
+            OnForm(Of Print_Window)(AddressOf CloseIt),
+            OnForm(Of F_DepositSlip)(AddressOf CloseIt)}).ToArray())
+      Assert.Equal(5, lstWindows.Count)
+      Assert.All(lstWindows, Sub(f) Assert.True(f.IsDisposed, f.GetType().Name & " is not disposed"))
+      ' What is left to the finalizer would dispose it now, after the windows that own it.
+      lstWindows.Clear()
+      GC.Collect()
+      GC.WaitForPendingFinalizers()
    End Sub
 
    <Fact>
