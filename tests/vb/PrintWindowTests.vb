@@ -126,28 +126,21 @@ Public Class PrintWindowTests
    <Fact>
    Public Sub PreviewAndPrintEachDoTheirOwnJobInAnyOrder()
       Dim iJob As Integer = LastJob()
+      ' Preview, then Print: after the print, exactly one new job.
+      Dim PreviewThenPrint As Func(Of Func(Of Boolean)()) =
+         Function() {OnForm(Of Print_Window)(Sub(f) Click(f.Preview)),
+                     PreviewShowsPagesAndPrintsNothing(Function() iJob),
+                     OnForm(Of Print_Window)(Sub(f) Click(f.btnPrint)),
+                     OnDialog("Print", Sub(d) ClickButton(d, "OK")),
+                     WaitUntil(Function()
+                                  If LastJob() = iJob Then Return False
+                                  Assert.Equal(iJob + 1, LastJob())
+                                  iJob += 1
+                                  Return True
+                               End Function)}
       Dim prnt_window As New Print_Window
       Drive(Sub() prnt_window.Go(New C_Print_Source(Document(150))),
-            OnForm(Of Print_Window)(Sub(f) Click(f.Preview)),
-            PreviewShowsPagesAndPrintsNothing(Function() iJob),
-            OnForm(Of Print_Window)(Sub(f) Click(f.btnPrint)),
-            OnDialog("Print", Sub(d) ClickButton(d, "OK")),
-            WaitUntil(Function() LastJob() > iJob),
-            OnForm(Of Print_Window)(
-               Sub(f)
-                  Assert.Equal(iJob + 1, LastJob())
-                  iJob += 1
-                  Click(f.Preview)
-               End Sub),
-            PreviewShowsPagesAndPrintsNothing(Function() iJob),
-            OnForm(Of Print_Window)(Sub(f) Click(f.btnPrint)),
-            OnDialog("Print", Sub(d) ClickButton(d, "OK")),
-            WaitUntil(Function() LastJob() > iJob),
-            OnForm(Of Print_Window)(
-               Sub(f)
-                  Assert.Equal(iJob + 1, LastJob())
-                  f.Close()
-               End Sub))
+            PreviewThenPrint().Concat(PreviewThenPrint()).Concat({OnForm(Of Print_Window)(AddressOf CloseIt)}).ToArray())
    End Sub
 
    <Fact>
