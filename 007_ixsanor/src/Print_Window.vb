@@ -459,6 +459,10 @@ Public Class Print_Window
     ''' </summary>
     Private Sub InitializeWindow()
 
+        ' Under Mono only the first PrintDocument of a run gets the printer's default paper; later
+        ' ones get A4. Listing the installed printers makes Mono read the printers afresh, so this
+        ' window's document starts on the default paper too.
+        Dim scPrinters As PrinterSettings.StringCollection = PrinterSettings.InstalledPrinters
         _printDocument = New PrintDocument
         _printSetupDialog = New PageSetupDialog
         _printDialog = New PrintDialog

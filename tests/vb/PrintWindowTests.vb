@@ -35,6 +35,27 @@ Public Class PrintWindowTests
    End Function
 
    ''' <summary>
+   ''' Prints Source from a new Print_Window to the PDF printer, and gives the PDF once it is whole.
+   ''' </summary>
+   Private Function PrintedPdf(ByVal Source As RichTextBox) As String
+      Dim tFolder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+      Dim dtStart As Date = Now.AddSeconds(-1)
+      Dim iJob As Integer = LastJob()
+      Dim tPdf As String = Nothing
+      Dim prnt_window As New Print_Window
+      Drive(Sub() prnt_window.Go(New C_Print_Source(Source)),
+            OnForm(Of Print_Window)(Sub(f) Click(f.btnPrint)),
+            OnDialog("Print", Sub(d) ClickButton(d, "OK")),
+            WaitUntil(Function()
+                         tPdf = If(Directory.Exists(tFolder), Directory.GetFiles(tFolder, "*.pdf").FirstOrDefault(Function(p) File.GetLastWriteTime(p) >= dtStart), Nothing)
+                         ' Once the printer has taken this job and has no job left, the PDF is whole.
+                         Return tPdf IsNot Nothing AndAlso LastJob() > iJob AndAlso Run("lpstat", "-o PDF") = ""
+                      End Function),
+            OnForm(Of Print_Window)(AddressOf CloseIt))
+      Return tPdf
+   End Function
+
+   ''' <summary>
    ''' A step that finds the open preview showing at least 3 pages, and no new job at the printer.
    ''' </summary>
    Private Function PreviewShowsPagesAndPrintsNothing(ByVal Job As Func(Of Integer)) As Func(Of Boolean)
@@ -96,19 +117,7 @@ Public Class PrintWindowTests
 
    <Fact>
    Public Sub PrintWritesEveryLineWholeWithinTheMargins()
-      Dim tFolder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
-      Dim dtStart As Date = Now.AddSeconds(-1)
-      Dim tPdf As String = Nothing
-      Dim prnt_window As New Print_Window
-      Drive(Sub() prnt_window.Go(New C_Print_Source(Document(150))),
-            OnForm(Of Print_Window)(Sub(f) Click(f.btnPrint)),
-            OnDialog("Print", Sub(d) ClickButton(d, "OK")),
-            WaitUntil(Function()
-                         tPdf = If(Directory.Exists(tFolder), Directory.GetFiles(tFolder, "*.pdf").FirstOrDefault(Function(p) File.GetLastWriteTime(p) >= dtStart), Nothing)
-                         ' Once the printer has no job left, the PDF is whole.
-                         Return tPdf IsNot Nothing AndAlso Run("lpstat", "-o PDF") = ""
-                      End Function),
-            OnForm(Of Print_Window)(AddressOf CloseIt))
+      Dim tPdf As String = PrintedPdf(Document(150))
       Dim atrPrinted() As String = Run("pdftotext", "-layout """ & tPdf & """ -").Split({vbLf, vbFormFeed}, StringSplitOptions.None).Select(Function(l) l.Trim()).ToArray()
       For iX As Integer = 1 To 150
          Assert.Contains(DocumentLine(iX), atrPrinted)
@@ -121,6 +130,18 @@ Public Class PrintWindowTests
       Assert.InRange(CDbl(mtcFirstWord.Groups(2).Value), 69, 75)
       Dim dRightMargin As Double = CDbl(Text.RegularExpressions.Regex.Match(tWords, "<page width=""([0-9.]+)""").Groups(1).Value) - 72
       Assert.InRange(Text.RegularExpressions.Regex.Matches(tWords, "xMax=""([0-9.]+)""").Cast(Of Text.RegularExpressions.Match)().Max(Function(m) CDbl(m.Groups(1).Value)), 0, dRightMargin + 3)
+   End Sub
+
+   <Fact>
+   Public Sub EachWindowOfARunPrintsOnThePrintersDefaultPaper()
+      ' 78 characters of 10-pt Courier, as a row of the deposit slip: 468 points, the width between
+      ' 1-inch margins on Letter.
+      Dim rtbRow As New RichTextBox With {.Font = New Font("Courier New", 10), .Text = "Row " & New String("-"c, 70) & " end"}
+      For iWindow As Integer = 1 To 2
+         Dim tPdf As String = PrintedPdf(rtbRow)
+         Assert.Contains("612 x 792 pts (letter)", Run("pdfinfo", """" & tPdf & """"))
+         Assert.Contains(rtbRow.Text, Run("pdftotext", "-layout """ & tPdf & """ -"))
+      Next
    End Sub
 
    <Fact>
