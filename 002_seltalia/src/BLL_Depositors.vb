@@ -57,8 +57,11 @@ Public Class BLL_Depositors
                ' throw, so the constructor fails instead of skipping the line. CType accepts
                ' integers that match no AccountType member.
                .AccountType = CType(CInt(atr_input(2)), M_Common.AccountType)
-               ' Assigned through the AccountNumber property. Save also writes through this
-               ' property, so load and save pass the value through the same conversion.
+               ' Save writes the account number encrypted, its special characters escaped as in
+               ' the address. A field that is no whole number of 28-character chunks was written
+               ' plain by an earlier version, and is encrypted by the next Save.
+               atr_input(3) = tcs.ReinsertSpecialChar(atr_input(3), True)
+               If atr_input(3).Length Mod 28 = 0 Then atr_input(3) = New Decrypt(atr_input(3)).PlainText
                .AccountNumber = atr_input(3)
                ' Only a line with exactly five fields loads an address.
                If atr_input.GetUpperBound(0) = 4 Then 'older file without address - future update support
@@ -133,6 +136,7 @@ Public Class BLL_Depositors
       bbs_sort = Nothing
       Dim bst_out As IO.StreamWriter = File.CreateText(mtFilePath)
       Dim tsb As New C_StringBuilder
+      Dim tcs As New C_Strings
       For iX As Int32 = 0 To atr_sort.GetUpperBound(0)
          dpt_item = Item(CInt(atr_itm_loc(iX)))
          With dpt_item
@@ -145,7 +149,9 @@ Public Class BLL_Depositors
             ' meaning of existing files.
             tsb.AppendString(CInt(.AccountType).ToString)
             tsb.AppendString(strSTRING_DELIMITER)
-            tsb.AppendString(.AccountNumber)
+            ' Encrypted again, as the depositor holds it, and escaped so that the delimiter
+            ' cannot appear inside the field.
+            tsb.AppendString(tcs.RemoveSpecialChar(New Encrypt(.AccountNumber).EncryptedText, True))
             tsb.AppendString(strSTRING_DELIMITER)
             tsb.AppendString(.SaveAddress)
             bst_out.WriteLine(tsb.FullText)

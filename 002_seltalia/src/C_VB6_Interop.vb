@@ -165,7 +165,8 @@ Public Class C_VB6_Interop
          .Arguments = "/" & CheckType
       End With
       tc = Nothing
-      Process.Start(cpi)
+      ' The updater runs on by itself; only this side's handle on it is released.
+      Process.Start(cpi)?.Dispose()
    End Sub
    ''' <summary>
    ''' The first non-empty path stays for the life of the instance.

@@ -40,11 +40,11 @@ Partial Public Class F_AmortizeLoan
     End Sub
 
     Private Sub btnView_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnView.Click
-        Dim amount As Single
+        Dim amount As Decimal
         Dim MaxLengthAmount As Integer
-        Dim interestAmount As Single
-        Dim principalAmount As Single
-        Dim payment As Single
+        Dim interestAmount As Decimal
+        Dim principalAmount As Decimal
+        Dim payment As Decimal
         Dim paymentNumber As Integer
         Dim MaxLengthNumber As Integer
         Dim tempString As String
@@ -118,12 +118,12 @@ Partial Public Class F_AmortizeLoan
             AddBoldText(.FullText, True)
         End With
 
-        ' Formatting to two decimals and assigning back to a Single rounds the payment to cents,
+        ' Formatting to two decimals and assigning back to a Decimal rounds the payment to cents,
         ' e.g. 536.8216 becomes 536.82.
         payment = mdLoanPayment.ToString("C2")
-        interestAmount = CSng(0)
-        principalAmount = CSng(0)
-        Dim StartingAmount As Single = amount
+        interestAmount = CDec(0)
+        principalAmount = CDec(0)
+        Dim StartingAmount As Decimal = amount
 
         Dim dateRoutines As New selberio.C_DateRoutines
         For paymentNumber = 1 To miMonths
@@ -192,6 +192,7 @@ Partial Public Class F_AmortizeLoan
             .Dispose()
         End With
         view = Nothing
+        printSource.Text.Dispose()
 
         dtbFirstPaymentDate.Tooltips_Active = tlpToolTips.Active
         dtbFirstPaymentDate.Focus()

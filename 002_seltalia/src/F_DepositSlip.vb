@@ -40,7 +40,7 @@ Public Class F_DepositSlip
     Private mtTapeOperation() As String      'Operations shown on calculator tape
     Private mtTapeNote() As String           'Note values shown on calculator tape
     Private miItems As Integer = 0           'Total number of checks in deposit
-    Private msTotalChecks As Single = 0      'Total amount of checks in deposit
+    Private msTotalChecks As Decimal = 0     'Total amount of checks in deposit
 
     Private mtCommonAppDataFolder As String = ""      'All users data folder for this program
     Private mtUserID As String = ""           'User ID for this program
@@ -97,7 +97,7 @@ Public Class F_DepositSlip
         ' change handler fills the routing, account type and account number labels.
         PopulateDepositors()
         dtbDepositDate.TextBox_Text = Now.ToShortDateString
-        ' Formatting first turns empty boxes into 0.00, which the CSng calls in CalculateTotal
+        ' Formatting first turns empty boxes into 0.00, which the CDec calls in CalculateTotal
         ' need.
         txtCurrency.Text = FormattedValue(txtCurrency.Text)
         txtCoins.Text = FormattedValue(txtCoins.Text)
@@ -416,6 +416,7 @@ Public Class F_DepositSlip
                 Me.dtbDepositDate.Tooltips_Active = Me.tlpTooltips.Active
                 .Dispose()
             End With
+            ilPrintSource.Text.Dispose()
 
         End If
 
@@ -535,12 +536,12 @@ Public Class F_DepositSlip
         ' this, because Shown loads both lists from that folder and user. miItems and
         ' msTotalChecks are added to here and are not reset by this method.
         Me.lvwTape.Items.Clear()
-        Dim lsValue As Single = 0
+        Dim lsValue As Decimal = 0
         ' Index 0 of the tape arrays is never read. TapeOperation and TapeNote must be at least as
         ' long as TapeValue, because the same index reads all three.
         For liLoop As Integer = 1 To mtTapeValue.GetUpperBound(0)
             Try
-                ' CleanNumber can return an empty string, which fails conversion to Single. The
+                ' CleanNumber can return an empty string, which fails conversion to Decimal. The
                 ' catch turns that into 0, and a 0 is never counted as a check.
                 lsValue = CleanNumber(mtTapeValue(liLoop))
             Catch ex As Exception
@@ -1092,22 +1093,22 @@ Public Class F_DepositSlip
 
         'Calculate the Cash
 
-        Dim lsCash As Single = 0.0
-        ' CSng needs numeric text in all three boxes. Shown and the LostFocus handlers run
+        Dim lsCash As Decimal = 0D
+        ' CDec needs numeric text in all three boxes. Shown and the LostFocus handlers run
         ' FormattedValue first, which turns blank or unparseable input into 0.00. Example: 100.00
         ' currency and 2.50 coins give cash of 102.50; adding 250.00 in checks gives 352.50;
         ' taking off 20.00 cash back gives 332.50.
-        lsCash = CSng(txtCurrency.Text) + CSng(txtCoins.Text)
+        lsCash = CDec(txtCurrency.Text) + CDec(txtCoins.Text)
         txtCash.Text = FormattedValue(lsCash.ToString)
 
         'Calculate the Subtotal
-        Dim lsSubtotal As Single = 0.0
+        Dim lsSubtotal As Decimal = 0D
         lsSubtotal = lsCash + msTotalChecks
         txtSubtotal.Text = FormattedValue(lsSubtotal.ToString)
 
         'Calculate the Total
-        Dim lsTotal As Single = 0.0
-        lsTotal = lsSubtotal - CSng(txtCashBack.Text)
+        Dim lsTotal As Decimal = 0D
+        lsTotal = lsSubtotal - CDec(txtCashBack.Text)
         txtTotal.Text = FormattedValue(lsTotal.ToString)
 
     End Sub
@@ -1422,9 +1423,9 @@ Public Class F_DepositSlip
     Private Function FormattedValue(ByVal RawString As String) As String
 
         'Create, format, and return the value
-        Dim lsValue As Single = 0
+        Dim lsValue As Decimal = 0
         Try
-            ' The implicit String-to-Single conversion throws on empty or non-numeric text. The
+            ' The implicit String-to-Decimal conversion throws on empty or non-numeric text. The
             ' catch leaves 0, so the result is always a two-decimal string such as 0.00, or
             ' 1,234.50 under a culture with comma grouping.
             lsValue = RawString

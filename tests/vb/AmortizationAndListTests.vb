@@ -11,27 +11,27 @@ Public Class AmortizationAndListTests
    Private ReadOnly moVB6 As New C_VB6_Interop
 
    ''' <summary>
-   ''' Opens the schedule of a loan of 1,200.00 at 12% over 12 months, as the calling program
-   ''' computes it: the monthly payment, and each month's interest on what is left.
+   ''' Opens the schedule of a loan, by default of 1,200.00 over 12 months, at 12% as the calling
+   ''' program computes it: the monthly payment, and each month's interest on what is left.
    ''' </summary>
-   Private Function ShowLoan(ByVal PaymentsMadeAt As String) As Action
+   Private Function ShowLoan(ByVal PaymentsMadeAt As String, Optional ByVal Amount As Integer = 1200, Optional ByVal Months As Integer = 12) As Action
       Dim dRate As Double = 0.01
-      Dim dPayment As Double = 1200 * dRate / (1 - (1 + dRate) ^ -12)
-      Dim dBalance As Double = 1200
-      Dim adInterest(12) As Double
-      For iX As Integer = 1 To 12
+      Dim dPayment As Double = Amount * dRate / (1 - (1 + dRate) ^ -Months)
+      Dim dBalance As Double = Amount
+      Dim adInterest(Months) As Double
+      For iX As Integer = 1 To Months
          adInterest(iX) = Math.Round(dBalance * dRate, 2)
          dBalance -= Math.Round(dPayment, 2) - adInterest(iX)
       Next
-      Return Sub() moVB6.ShowAmortization("1200", "12", 12, PaymentsMadeAt, dPayment, adInterest)
+      Return Sub() moVB6.ShowAmortization(Amount.ToString, "12", Months, PaymentsMadeAt, dPayment, adInterest)
    End Function
 
    ''' <summary>
    ''' Sets the first payment date and the check boxes, presses View, and returns the schedule.
    ''' </summary>
-   Private Function Schedule(ByVal PaymentsMadeAt As String, ByVal FirstPayment As String, ByVal WithDates As Boolean, ByVal WithUnderlines As Boolean) As RichTextBox
+   Private Function Schedule(ByVal PaymentsMadeAt As String, ByVal FirstPayment As String, ByVal WithDates As Boolean, ByVal WithUnderlines As Boolean, Optional ByVal Amount As Integer = 1200, Optional ByVal Months As Integer = 12) As RichTextBox
       Dim rtbSchedule As RichTextBox = Nothing
-      Drive(ShowLoan(PaymentsMadeAt),
+      Drive(ShowLoan(PaymentsMadeAt, Amount, Months),
             OnForm(Of F_AmortizeLoan)(
                Sub(f)
                   f.dtbFirstPaymentDate.TextBox_Text = FirstPayment
@@ -61,6 +61,23 @@ Public Class AmortizationAndListTests
       Assert.Equal({"1", "01/15/2027", "106.62", "12.00", "94.62", "1,105.38"}, atrRows(1).Split({" "c}, StringSplitOptions.RemoveEmptyEntries))
       Assert.Equal({"12", "12/15/2027"}, atrRows(12).Split({" "c}, StringSplitOptions.RemoveEmptyEntries).Take(2))
       Assert.EndsWith(" 0.00", atrRows(12).TrimEnd())
+   End Sub
+
+   ''' <summary>
+   ''' On a loan of 300,000.00 over 360 months, each row's principal is its payment less its
+   ''' interest, and each balance is the one before less the principal, to the cent.
+   ''' </summary>
+   <Fact>
+   Public Sub LargeLoanKeepsItsCents()
+      Dim atrLines() As String = Schedule("Beginning of month", "", False, False, 300000, 360).Lines
+      Dim iHeading As Integer = Array.FindIndex(atrLines, Function(l) l.StartsWith("Number"))
+      Dim decBalance As Decimal = 300000
+      For Each tRow As String In atrLines.Skip(iHeading + 1).Take(360)
+         Dim adecRow() As Decimal = tRow.Split({" "c}, StringSplitOptions.RemoveEmptyEntries).Skip(1).Select(Function(t) CDec(t)).ToArray()
+         decBalance -= adecRow(2)
+         Assert.Equal({adecRow(0) - adecRow(1), decBalance}, {adecRow(2), adecRow(3)})
+      Next
+      Assert.Equal(0D, decBalance)
    End Sub
 
    <Fact>

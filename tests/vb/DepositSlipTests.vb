@@ -87,6 +87,21 @@ Public Class DepositSlipTests
    End Sub
 
    <Fact>
+   Public Sub LargeAmountsKeepTheirCents()
+      Drive(ShowSlip("123456.78 + loan", "0.01 + fee"),
+            OnForm(Of F_DepositSlip)(
+               Sub(f)
+                  Assert.Equal("123,456.78", f.lvwTape.Items(0).SubItems(2).Text)
+                  Assert.Equal("123,456.79", f.txtTotalChecks.Text)
+                  f.txtCurrency.Text = "100000.01"
+                  LoseFocus(f.txtCurrency)
+                  Assert.Equal("100,000.01", f.txtCash.Text)
+                  Assert.Equal("223,456.80", f.txtTotal.Text)
+                  CloseIt(f)
+               End Sub))
+   End Sub
+
+   <Fact>
    Public Sub ChecksFill61RowsOnPage2And62OnEachLaterPage()
       moData.AddBank("First Bank", "111000025", "")
       moData.AddDepositor("Ann Smith", "12345", "")

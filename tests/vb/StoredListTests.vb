@@ -39,6 +39,7 @@ Public Class StoredListTests
       Dim ilDepositors As New BLL_Depositors(mtFolder, "ANN")
       ilDepositors.Add(New BLL_Depositor With {.Name = "Ann", .AccountType = AccountType.Savings, .AccountNumber = "000123456789", .Address = "2 Elm St" & vbCrLf & "Shelbyville"})
       ilDepositors.Save()
+      Assert.DoesNotContain("000123456789", File.ReadAllText(mtFolder & "ANN_depositors.txt"))
 
       Dim ilLoaded As New BLL_Depositors(mtFolder, "ANN")
       Assert.Equal(AccountType.Savings, ilLoaded(0).AccountType)
