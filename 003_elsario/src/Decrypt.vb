@@ -141,7 +141,7 @@ Public Class Decrypt
 					Exit Select
 			End Select
 
-			mtTemp += Chr(159 - Asc(OldString.Substring(Startindex - 1, 1)))
+			mtTemp += ChrW((159 - AscW(OldString.Substring(Startindex - 1, 1))) And &HFFFF)
 		Next
 		Return mtTemp
 	End Function

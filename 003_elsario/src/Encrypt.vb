@@ -121,10 +121,10 @@ Public Class Encrypt
 			End Select
 
 			If Startindex <= ycount Then
-				Mid(CodeKey, Endindex, 1) = Chr(159 - Asc(XString.Substring(Startindex - 1, 1)))
+				Mid(CodeKey, Endindex, 1) = ChrW((159 - AscW(XString.Substring(Startindex - 1, 1))) And &HFFFF)
 			Else
 				Randomize(Now.Second / Now.Millisecond)
-				Mid(CodeKey, Endindex, 1) = Chr(Int(94 * CInt(Rnd()) + 33))
+				Mid(CodeKey, Endindex, 1) = Chr(Int(94 * Rnd() + 33))
 			End If
 		Next
 
@@ -177,7 +177,7 @@ Public Class Encrypt
 					Exit Select
 			End Select
 			Randomize(Now.Second / Now.Millisecond)
-			Mid(CodeKey, Endindex, 1) = Chr(Int(94 * CInt(Rnd()) + 33))
+			Mid(CodeKey, Endindex, 1) = Chr(Int(94 * Rnd() + 33))
 		Next
 
 		Return CodeKey

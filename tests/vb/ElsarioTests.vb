@@ -19,6 +19,8 @@ Public Class ElsarioTests
       Dim ecr As New Encrypt(tPlain)
       Assert.Equal(tPlain, New Decrypt(ecr.EncryptedText).PlainText)
       Assert.Equal(tPlain, New Decrypt(ecr.EncryptedArray).PlainText)
+      Dim tAccented As String = "Caf" & ChrW(233) & " 5"
+      Assert.Equal(tAccented, New Decrypt(New Encrypt(tAccented).EncryptedText).PlainText)
    End Sub
 
    <Fact>
