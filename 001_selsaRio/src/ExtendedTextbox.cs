@@ -154,6 +154,7 @@ namespace selsaRio
 
         protected override void OnGotFocus(EventArgs e)
         {
+            base.OnGotFocus(e);
             ExtendedTextbox extendedTextbox = this;
             if (this._mbHighlightText)
             {
@@ -187,6 +188,7 @@ namespace selsaRio
             {
                 this.meLastKeystroke = ExtendedTextbox.KeyPressed.NothingSpecial;
             }
+            base.OnKeyDown(e);
         }
 
         /// <summary>
@@ -220,6 +222,7 @@ namespace selsaRio
                     }
                     break;
             }
+            base.OnKeyPress(e);
         }
 
         protected override void OnLeave(EventArgs e)
@@ -228,6 +231,7 @@ namespace selsaRio
             {
                 this.Text = this.Text.Trim();
             }
+            base.OnLeave(e);
         }
 
         private void AllowLettersOnly(KeyPressEventArgs e)
@@ -288,10 +292,9 @@ namespace selsaRio
             {
                 if (this._mbMinusSign)
                 {
-                    // A minus sign is rejected unless the caret is at the first position. Existing
-                    // text after the caret is not checked, so a second minus can still be typed at
-                    // position 0.
-                    if (this.SelectionStart > 0)
+                    // A minus sign is rejected unless the caret is at the first position, and there
+                    // only when the text starts with no minus or the selection replaces it.
+                    if (this.SelectionStart > 0 || (this.SelectionLength == 0 && this.Text.StartsWith(this.mtMinus)))
                     {
                         flag = true;
                     }

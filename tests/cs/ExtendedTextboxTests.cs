@@ -133,6 +133,22 @@ namespace cstests
         }
 
         [Fact]
+        public void SubscribersHearKeysFocusAndLeave()
+        {
+            var box = new TypingBox(ExtendedTextbox.KeystrokeOption.NumbersOnly) { belnezaTrimSpaces = true };
+            var heard = new System.Collections.Generic.List<string>();
+            box.KeyDown += (sender, e) => heard.Add("KeyDown");
+            box.KeyPress += (sender, e) => heard.Add("KeyPress refused " + e.Handled);
+            box.GotFocus += (sender, e) => heard.Add("GotFocus");
+            box.Leave += (sender, e) => heard.Add("Leave " + box.Text);
+            box.Type('x');
+            box.GetFocus();
+            box.Text = " 1 ";
+            box.LeaveBox();
+            Assert.Equal(new[] { "KeyDown", "KeyPress refused True", "GotFocus", "Leave 1" }, heard);
+        }
+
+        [Fact]
         public void LeaveTrimsSpacesOnlyWhenSet()
         {
             var box = new TypingBox(ExtendedTextbox.KeystrokeOption.All) { Text = "  name  " };
