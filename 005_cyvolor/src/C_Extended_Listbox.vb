@@ -150,9 +150,9 @@ Public Class C_Extended_Listbox
             _dataTable.Rows.RemoveAt(index)
         Catch ex As Exception
             Clear()
-            ' This replaces the table object, so a reference obtained earlier from the DataTable
-            ' property no longer reflects the list.
-            _dataTable = cloneTable.Copy()
+            ' The rows go back into the same table object, so a reference obtained earlier from
+            ' the DataTable property still shows the list.
+            _dataTable.Merge(cloneTable)
         End Try
         cloneTable = Nothing
     End Sub

@@ -25,9 +25,12 @@ Public Class CyvolorTests
       Assert.Equal(2, elb.InsertAt(2, "c", "tc"))
       Assert.Equal(5, elb.InsertAt(99, "f"))
       Assert.Equal("a,b,c,d,e,f", Texts(elb))
+      Dim dtBound As DataTable = elb.DataTable
       elb.RemoveAt(2)
       elb.RemoveAt(42)
       Assert.Equal("a,b,d,e,f", Texts(elb))
+      Assert.Same(dtBound, elb.DataTable)
+      Assert.Equal(5, dtBound.Rows.Count)
       elb.Clear()
       Assert.True(elb.NoItems)
    End Sub
