@@ -6,6 +6,13 @@ Public Class Print_Window
     ''' Index of the next character to print. It is shared between BeginPrint and PrintPage.
     ''' </summary>
     Private _checkPrint As Integer
+    ''' <summary>
+    ''' The character index where the job ends, the pages it has laid out so far, and the range
+    ''' chosen in the print dialog. All three are set in BeginPrint.
+    ''' </summary>
+    Private _endPrint As Integer
+    Private _pagesPrinted As Integer
+    Private _printRange As PrintRange
     Private _lastSavePath As String = ""
     ''' <summary>
     ''' Used when the window is shown without Go, so the text-loading step still has a source to
@@ -63,7 +70,7 @@ Public Class Print_Window
                 Else
                     rtbText.SaveFile(.FileName, RichTextBoxStreamType.PlainText)
                 End If
-                _lastSavePath = .FileName
+                _lastSavePath = IO.Path.GetDirectoryName(.FileName)
             End If
             .Dispose()
         End With
@@ -99,6 +106,7 @@ Public Class Print_Window
 
     Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
         'Give printDocument a value and show the print dialog.
+        _printDocument.DocumentName = _documentName
         _printDialog.Document = _printDocument
         _printDocument.PrintController = New StandardPrintController
         ' Prints only when the user confirms the dialog. Cancel prints nothing.
@@ -135,19 +143,43 @@ Public Class Print_Window
         ' jobs on the same document, so without this reset a print after a preview would start
         ' where the preview ended.
         _checkPrint = 0
+        _endPrint = rtbText.TextLength
+        _pagesPrinted = 0
+        ' The range chosen in the print dialog applies to a print. The preview shows every page.
+        _printRange = PrintRange.AllPages
+        If Not _printDocument.PrintController.IsPreview Then _printRange = _printDocument.PrinterSettings.PrintRange
+        If _printRange = PrintRange.Selection Then
+            _checkPrint = rtbText.SelectionStart
+            ' SelectedText counts each line break once, as Text does. Under Mono, SelectionLength
+            ' counts a line break selected with the mouse twice.
+            _endPrint = rtbText.SelectionStart + rtbText.SelectedText.Length
+        End If
     End Sub
     ''' <summary>
     ''' Prints one page starting at character index _checkPrint. RichTextBoxPrintCtrl.Print returns
     ''' the index of the first character that did not fit, and the next PrintPage call continues
-    ''' from there. Pages are requested until every character of TextLength has been printed.
+    ''' from there. Pages are requested until every character up to _endPrint has been printed, or
+    ''' until the last page of a range of pages.
     ''' </summary>
     Private Sub _printDocument_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles _printDocument.PrintPage
 
+        ' For a range of pages, the pages before FromPage are laid out on a scratch page, which
+        ' finds the character where FromPage starts.
+        If _printRange = PrintRange.SomePages Then
+            Using bmpScratch As New Bitmap(1, 1), grScratch As Graphics = Graphics.FromImage(bmpScratch)
+                Do While _pagesPrinted < _printDocument.PrinterSettings.FromPage - 1 AndAlso _checkPrint < _endPrint
+                    _checkPrint = rtbText.Print(_checkPrint, _endPrint, New PrintPageEventArgs(grScratch, e.MarginBounds, e.PageBounds, e.PageSettings))
+                    _pagesPrinted += 1
+                Loop
+            End Using
+        End If
+
         'Use the Print method in the RichTextBoxPrintCtrl control.
-        _checkPrint = rtbText.Print(_checkPrint, rtbText.TextLength, e)
+        _checkPrint = rtbText.Print(_checkPrint, _endPrint, e)
+        _pagesPrinted += 1
 
         'Do we have more pages to print?
-        If (_checkPrint < rtbText.TextLength) Then e.HasMorePages = True Else e.HasMorePages = False
+        If (_checkPrint < _endPrint) AndAlso Not (_printRange = PrintRange.SomePages AndAlso _pagesPrinted >= _printDocument.PrinterSettings.ToPage) Then e.HasMorePages = True Else e.HasMorePages = False
 
     End Sub
 
@@ -286,16 +318,16 @@ Public Class Print_Window
         Set(ByVal Value As Single)
             Dim v As Single
             Select Case Value
-                Case Is < -22
-                    v = -22
+                Case Is < 0
+                    v = 0
                 Case Is > 22
                     v = 22
                 Case Else
                     v = Value
             End Select
             ' Stored in hundredths of an inch, the unit used by PrintDocument margins. For
-            ' example, 1.25 is stored as 125, and the default of 100 reads back as 1.0. Top and
-            ' bottom accept -22 to 22.
+            ' example, 1.25 is stored as 125, and the default of 100 reads back as 1.0. All four
+            ' margins accept 0 to 22, as the document's margins take no negative value.
             _marginBottom = CInt(v * 100)
         End Set
     End Property
@@ -364,8 +396,8 @@ Public Class Print_Window
         Set(ByVal Value As Single)
             Dim v As Single
             Select Case Value
-                Case Is < -22
-                    v = -22
+                Case Is < 0
+                    v = 0
                 Case Is > 22
                     v = 22
                 Case Else

@@ -20,7 +20,9 @@ Public Class RichTextBoxPrintCtrl
       Dim rBounds As Rectangle = e.MarginBounds
       Dim sngTop As Single = rBounds.Top
       Dim iSaveStart As Integer = SelectionStart
-      Dim iSaveLength As Integer = SelectionLength
+      ' Put back at the end. Under Mono, SelectionLength counts a line break selected with the mouse
+      ' twice; SelectedText counts it once, as Select does.
+      Dim iSaveLength As Integer = SelectedText.Length
       Dim tText As String = Text.Replace(vbCrLf, vbLf)
       e.Graphics.SetClip(rBounds)
       Dim iNext As Integer = charFrom

@@ -36,15 +36,20 @@ Public Class PrintWindowTests
 
    ''' <summary>
    ''' Prints Source from a new Print_Window to the PDF printer, and gives the PDF once it is whole.
+   ''' BeforePrint acts on the window before Print is clicked.
    ''' </summary>
-   Private Function PrintedPdf(ByVal Source As RichTextBox) As String
+   Private Function PrintedPdf(ByVal Source As RichTextBox, Optional ByVal BeforePrint As Action(Of Print_Window) = Nothing) As String
       Dim tFolder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
       Dim dtStart As Date = Now.AddSeconds(-1)
       Dim iJob As Integer = LastJob()
       Dim tPdf As String = Nothing
       Dim prnt_window As New Print_Window
       Drive(Sub() prnt_window.Go(New C_Print_Source(Source)),
-            OnForm(Of Print_Window)(Sub(f) Click(f.btnPrint)),
+            OnForm(Of Print_Window)(
+               Sub(f)
+                  If BeforePrint IsNot Nothing Then BeforePrint(f)
+                  Click(f.btnPrint)
+               End Sub),
             OnDialog("Print", Sub(d) ClickButton(d, "OK")),
             WaitUntil(Function()
                          tPdf = If(Directory.Exists(tFolder), Directory.GetFiles(tFolder, "*.pdf").FirstOrDefault(Function(p) File.GetLastWriteTime(p) >= dtStart), Nothing)
@@ -144,6 +149,49 @@ Public Class PrintWindowTests
       Next
    End Sub
 
+   ''' <summary>
+   ''' The numbers of the document's lines in a PDF, in the order printed.
+   ''' </summary>
+   Private Function PrintedLines(ByVal Pdf As String) As Integer()
+      Return Text.RegularExpressions.Regex.Matches(Run("pdftotext", "-layout """ & Pdf & """ -"), "Line (\d{3}):").Cast(Of Text.RegularExpressions.Match)().Select(Function(m) CInt(m.Groups(1).Value)).ToArray()
+   End Function
+
+   ''' <summary>
+   ''' The range chosen in the print dialog: pages 2 to 3 of 5 print two pages' lines from where page 2
+   ''' starts, and a selection prints only its lines. The preview still shows every page.
+   ''' </summary>
+   <Fact>
+   Public Sub PrintsTheChosenPagesOrTheSelection()
+      Dim ChoosePages As Action(Of Print_Window) =
+         Sub(f)
+            f._printDocument.PrinterSettings.PrintRange = PrintRange.SomePages
+            f._printDocument.PrinterSettings.FromPage = 2
+            f._printDocument.PrinterSettings.ToPage = 3
+         End Sub
+      Dim tPdf As String = PrintedPdf(Document(250), ChoosePages)
+      Assert.Matches("Pages: +2\n", Run("pdfinfo", """" & tPdf & """"))
+      Dim aiPrinted() As Integer = PrintedLines(tPdf)
+      Assert.Equal(Enumerable.Range(aiPrinted(0), aiPrinted.Length), aiPrinted)
+      Assert.Equal(2 * (aiPrinted(0) - 1), aiPrinted.Length)
+
+      tPdf = PrintedPdf(Document(150),
+                        Sub(f)
+                           f.rtbText.Select(f.rtbText.GetFirstCharIndexFromLine(2), f.rtbText.GetFirstCharIndexFromLine(5) - f.rtbText.GetFirstCharIndexFromLine(2))
+                           f._printDocument.PrinterSettings.PrintRange = PrintRange.Selection
+                        End Sub)
+      Assert.Equal({3, 4, 5}, PrintedLines(tPdf))
+
+      Dim prnt_window As New Print_Window
+      Drive(Sub() prnt_window.Go(New C_Print_Source(Document(150))),
+            OnForm(Of Print_Window)(
+               Sub(f)
+                  ChoosePages(f)
+                  Click(f.Preview)
+               End Sub),
+            PreviewShowsPagesAndPrintsNothing(Function() LastJob()),
+            OnForm(Of Print_Window)(AddressOf CloseIt))
+   End Sub
+
    <Fact>
    Public Sub PreviewAndPrintEachDoTheirOwnJobInAnyOrder()
       Dim iJob As Integer = LastJob()
@@ -235,7 +283,8 @@ Public Class PrintWindowTests
       Dim prnt_window As New Print_Window With {.LeftMargin = -1, .RightMargin = 30, .TopMargin = -30, .BottomMargin = 1.25}
       Assert.Equal(0, prnt_window.LeftMargin)
       Assert.Equal(22, prnt_window.RightMargin)
-      Assert.Equal(-22, prnt_window.TopMargin)
+      Assert.Equal(0, prnt_window.TopMargin)
+      Assert.Equal(0, New Print_Window With {.BottomMargin = -1}.BottomMargin)
       Assert.Equal(1.25, prnt_window.BottomMargin)
    End Sub
 End Class
