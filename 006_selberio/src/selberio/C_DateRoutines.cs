@@ -445,8 +445,10 @@ namespace selberio
     /// </summary>
     public string NewKey()
     {
-        var RetVal = DateToSortDate(DateTime.Now.Date);
-        RetVal += DateTime.Now.ToString("HHmmss");
+        // One reading of the clock, so the date and the time come from the same moment.
+        var KeyTime = DateTime.Now;
+        var RetVal = DateToSortDate(KeyTime.Date);
+        RetVal += KeyTime.ToString("HHmmss");
         return RetVal;
     }
     
