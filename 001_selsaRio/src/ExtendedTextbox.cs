@@ -44,8 +44,7 @@ namespace selsaRio
         {
             get
             {
-                bool result = this._mbDecimalPoint;
-                return result;
+                return this._mbDecimalPoint;
             }
             set
             {
@@ -58,8 +57,7 @@ namespace selsaRio
         {
             get
             {
-                bool result = this._mbHighlightText;
-                return result;
+                return this._mbHighlightText;
             }
             set
             {
@@ -72,8 +70,7 @@ namespace selsaRio
         {
             get
             {
-                ExtendedTextbox.KeystrokeOption result = this._meKeystrokeOption;
-                return result;
+                return this._meKeystrokeOption;
             }
             set
             {
@@ -86,8 +83,7 @@ namespace selsaRio
         {
             get
             {
-                bool result = this._mbMinusSign;
-                return result;
+                return this._mbMinusSign;
             }
             set
             {
@@ -100,8 +96,7 @@ namespace selsaRio
         {
             get
             {
-                bool result = this._mbThousandsSeparator;
-                return result;
+                return this._mbThousandsSeparator;
             }
             set
             {
@@ -114,8 +109,7 @@ namespace selsaRio
         {
             get
             {
-                bool result = this._mbTrimSpaces;
-                return result;
+                return this._mbTrimSpaces;
             }
             set
             {
@@ -139,8 +133,6 @@ namespace selsaRio
             this.mtDecimal = numberFormat.NumberDecimalSeparator;
             this.mtSeparator = numberFormat.NumberGroupSeparator;
             this.mtMinus = numberFormat.NegativeSign;
-            numberFormat = null;
-            cultureInfo = null;
         }
 
         /// <summary>
@@ -155,17 +147,15 @@ namespace selsaRio
         protected override void OnGotFocus(EventArgs e)
         {
             base.OnGotFocus(e);
-            ExtendedTextbox extendedTextbox = this;
             if (this._mbHighlightText)
             {
-                extendedTextbox.SelectAll();
+                this.SelectAll();
             }
             else
             {
-                extendedTextbox.SelectionLength = 0;
-                extendedTextbox.SelectionStart = extendedTextbox.Text.Length;
+                this.SelectionLength = 0;
+                this.SelectionStart = this.Text.Length;
             }
-            extendedTextbox = null;
         }
 
         /// <summary>
@@ -199,8 +189,8 @@ namespace selsaRio
         {
             switch (Strings.Asc(e.KeyChar))
             {
-                case 8:
-                case 13:
+                case miKEY_BACKSPACE:
+                case miKEY_ENTER:
                     break;
                 default:
                     switch (this._meKeystrokeOption)
@@ -236,20 +226,18 @@ namespace selsaRio
 
         private void AllowLettersOnly(KeyPressEventArgs e)
         {
-            KeyPressEventArgs e2 = e;
             // A character passes if it falls between "a" and "z" or between "A" and "Z" by string
             // comparison, or is a space; everything else is rejected with a beep.
-            if (Operators.CompareString(Conversions.ToString(e2.KeyChar), "a", false) < 0 | Operators.CompareString(Conversions.ToString(e2.KeyChar), "z", false) > 0)
+            if (Operators.CompareString(Conversions.ToString(e.KeyChar), mtLOWER_A, false) < 0 | Operators.CompareString(Conversions.ToString(e.KeyChar), mtLOWER_Z, false) > 0)
             {
-                if (Operators.CompareString(Conversions.ToString(e2.KeyChar), "A", false) < 0 | Operators.CompareString(Conversions.ToString(e2.KeyChar), "Z", false) > 0)
+                if (Operators.CompareString(Conversions.ToString(e.KeyChar), mtUPPER_A, false) < 0 | Operators.CompareString(Conversions.ToString(e.KeyChar), mtUPPER_Z, false) > 0)
                 {
-                    if (Operators.CompareString(Conversions.ToString(e2.KeyChar), " ", false) != 0)
+                    if (Operators.CompareString(Conversions.ToString(e.KeyChar), mtSPACE, false) != 0)
                     {
                         this.DumpKeystroke(e, true);
                     }
                 }
             }
-            e2 = null;
         }
 
         /// <summary>
@@ -265,9 +253,9 @@ namespace selsaRio
                 this.mbIgnoreKeystroke = false;
                 return;
             }
-            bool flag;
-            string text = Conversions.ToString(e.KeyChar);
-            bool flag2 = false;
+            bool rejectKey;
+            string keyText = Conversions.ToString(e.KeyChar);
+            bool keySubstituted = false;
 
             // The number-pad decimal key is treated as the culture decimal separator whatever
             // character it produced, and the space bar counts as the group separator only when
@@ -275,36 +263,35 @@ namespace selsaRio
             switch (this.meLastKeystroke)
             {
                 case ExtendedTextbox.KeyPressed.NumberPadDecimal:
-                    text = this.mtDecimal;
-                    flag2 = true;
+                    keyText = this.mtDecimal;
+                    keySubstituted = true;
                     break;
                 case ExtendedTextbox.KeyPressed.SpaceBar:
                     if (Strings.Asc(this.mtSeparator) == 160)
                     {
-                        text = this.mtSeparator;
-                        flag2 = true;
+                        keyText = this.mtSeparator;
+                        keySubstituted = true;
                     }
                     break;
             }
-            flag = false;
-            string text2 = text;
-            if (Operators.CompareString(text2, this.mtMinus, false) == 0)
+            rejectKey = false;
+            if (Operators.CompareString(keyText, this.mtMinus, false) == 0)
             {
                 if (this._mbMinusSign)
                 {
                     // A minus sign is rejected unless the caret is at the first position, and there
-                    // only when the text starts with no minus or the selection replaces it.
+                    // only when the keyText starts with no minus or the selection replaces it.
                     if (this.SelectionStart > 0 || (this.SelectionLength == 0 && this.Text.StartsWith(this.mtMinus)))
                     {
-                        flag = true;
+                        rejectKey = true;
                     }
                 }
                 else
                 {
-                    flag = true;
+                    rejectKey = true;
                 }
             }
-            else if (Operators.CompareString(text2, this.mtDecimal, false) == 0)
+            else if (Operators.CompareString(keyText, this.mtDecimal, false) == 0)
             {
                 if (this._mbDecimalPoint)
                 {
@@ -313,9 +300,9 @@ namespace selsaRio
                     // separator.
                     if (this.Text.IndexOf(Conversions.ToChar(this.mtDecimal)) > -1)
                     {
-                        flag = true;
+                        rejectKey = true;
                     }
-                    else if (flag2)
+                    else if (keySubstituted)
                     {
                         this.DumpKeystroke(e, false);
                         this.mbIgnoreKeystroke = true;
@@ -324,16 +311,16 @@ namespace selsaRio
                 }
                 else
                 {
-                    flag = true;
+                    rejectKey = true;
                 }
             }
-            else if (Operators.CompareString(text2, this.mtSeparator, false) == 0)
+            else if (Operators.CompareString(keyText, this.mtSeparator, false) == 0)
             {
                 if (this._mbThousandsSeparator)
                 {
                     // A group separator typed directly is accepted as is; only one coming from the
                     // space bar is replaced through SendKeys.
-                    if (flag2)
+                    if (keySubstituted)
                     {
                         this.DumpKeystroke(e, false);
                         this.mbIgnoreKeystroke = true;
@@ -342,14 +329,14 @@ namespace selsaRio
                 }
                 else
                 {
-                    flag = true;
+                    rejectKey = true;
                 }
             }
-            else if (Operators.CompareString(Conversions.ToString(e.KeyChar), "0", false) < 0 || Operators.CompareString(Conversions.ToString(e.KeyChar), "9", false) > 0)
+            else if (Operators.CompareString(Conversions.ToString(e.KeyChar), mtZERO, false) < 0 || Operators.CompareString(Conversions.ToString(e.KeyChar), mtNINE, false) > 0)
             {
-                flag = true;
+                rejectKey = true;
             }
-            if (flag)
+            if (rejectKey)
             {
                 this.DumpKeystroke(e, true);
             }
@@ -357,38 +344,35 @@ namespace selsaRio
 
         private void AllowNoSpecialChar(KeyPressEventArgs e)
         {
-            KeyPressEventArgs e2 = e;
             // Same as the letters check, with "0" to "9" also allowed.
-            if (Operators.CompareString(Conversions.ToString(e2.KeyChar), "a", false) < 0 | Operators.CompareString(Conversions.ToString(e2.KeyChar), "z", false) > 0)
+            if (Operators.CompareString(Conversions.ToString(e.KeyChar), mtLOWER_A, false) < 0 | Operators.CompareString(Conversions.ToString(e.KeyChar), mtLOWER_Z, false) > 0)
             {
-                if (Operators.CompareString(Conversions.ToString(e2.KeyChar), "A", false) < 0 | Operators.CompareString(Conversions.ToString(e2.KeyChar), "Z", false) > 0)
+                if (Operators.CompareString(Conversions.ToString(e.KeyChar), mtUPPER_A, false) < 0 | Operators.CompareString(Conversions.ToString(e.KeyChar), mtUPPER_Z, false) > 0)
                 {
-                    if (Operators.CompareString(Conversions.ToString(e2.KeyChar), "0", false) < 0 | Operators.CompareString(Conversions.ToString(e2.KeyChar), "9", false) > 0)
+                    if (Operators.CompareString(Conversions.ToString(e.KeyChar), mtZERO, false) < 0 | Operators.CompareString(Conversions.ToString(e.KeyChar), mtNINE, false) > 0)
                     {
-                        if (Operators.CompareString(Conversions.ToString(e2.KeyChar), " ", false) != 0)
+                        if (Operators.CompareString(Conversions.ToString(e.KeyChar), mtSPACE, false) != 0)
                         {
                             this.DumpKeystroke(e, true);
                         }
                     }
                 }
             }
-            e2 = null;
         }
 
         private void AllowPhoneChar(KeyPressEventArgs e)
         {
-            KeyPressEventArgs e2 = e;
             // Allows digits, dash, both parentheses and space only; the order or count of these is
             // not checked.
-            if (Operators.CompareString(Conversions.ToString(e2.KeyChar), "0", false) < 0 | Operators.CompareString(Conversions.ToString(e2.KeyChar), "9", false) > 0)
+            if (Operators.CompareString(Conversions.ToString(e.KeyChar), mtZERO, false) < 0 | Operators.CompareString(Conversions.ToString(e.KeyChar), mtNINE, false) > 0)
             {
-                if (Operators.CompareString(Conversions.ToString(e2.KeyChar), "-", false) != 0)
+                if (Operators.CompareString(Conversions.ToString(e.KeyChar), mtDASH, false) != 0)
                 {
-                    if (Operators.CompareString(Conversions.ToString(e2.KeyChar), "(", false) != 0)
+                    if (Operators.CompareString(Conversions.ToString(e.KeyChar), mtLEFT_PAREN, false) != 0)
                     {
-                        if (Operators.CompareString(Conversions.ToString(e2.KeyChar), ")", false) != 0)
+                        if (Operators.CompareString(Conversions.ToString(e.KeyChar), mtRIGHT_PAREN, false) != 0)
                         {
-                            if (Operators.CompareString(Conversions.ToString(e2.KeyChar), " ", false) != 0)
+                            if (Operators.CompareString(Conversions.ToString(e.KeyChar), mtSPACE, false) != 0)
                             {
                                 this.DumpKeystroke(e, true);
                             }
@@ -396,7 +380,6 @@ namespace selsaRio
                     }
                 }
             }
-            e2 = null;
         }
 
         /// <summary>
