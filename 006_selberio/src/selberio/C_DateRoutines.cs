@@ -51,8 +51,8 @@ namespace selberio
         var WorkdaysRemaining = WorkdayNumber;
         int J;
         DateTime PartialDate = default;
-        var loopTo = DateTime.DaysInMonth(PassedDate.Year, PassedDate.Month);
-        for (J = 1; J <= loopTo; J++)
+        var DaysInMonth = DateTime.DaysInMonth(PassedDate.Year, PassedDate.Month);
+        for (J = 1; J <= DaysInMonth; J++)
         {
             PartialDate = BuildDate(DateMonth, J.ToString(), DateYear);
             var DayNumber = (int)PartialDate.DayOfWeek;
@@ -130,7 +130,7 @@ namespace selberio
     
     public DateTime FirstDateInMonth(DateTime PassedDate)
     {
-        return BuildDate(PassedDate.Month.ToString(), 1.ToString(), PassedDate.Year.ToString());
+        return BuildDate(PassedDate.Month.ToString(), "1", PassedDate.Year.ToString());
     }
     
     public bool GoodDateElements(int monthElement, int dayElement, int yearElement, [Optional(), DefaultParameterValue(true)] ref bool goodMonth, [Optional(), DefaultParameterValue(true)] ref bool goodDay, [Optional(), DefaultParameterValue(true)] ref bool goodYear)
@@ -140,37 +140,25 @@ namespace selberio
         goodDay = false;
         goodYear = false;
         var RetVal = false;
-        switch (monthElement)
+        if (1 <= monthElement && monthElement <= 12)
         {
-            case var @case when 1 <= @case && @case <= 12:
-                {
-                    goodMonth = true;
-                    break;
-                }
+            goodMonth = true;
         }
 
-        switch (yearElement)
+        if (1700 <= yearElement && yearElement <= 9998)
         {
-            case var case1 when 1700 <= case1 && case1 <= 9998:
-                {
-                    goodYear = true;
-                    break;
-                }
+            goodYear = true;
         }
 
         if (goodMonth)
         {
             if (goodYear)
             {
-                switch (dayElement)
+                // The day is only checked once the month and year are known to be valid,
+                // because DaysInMonth throws for a month outside 1 to 12.
+                if (1 <= dayElement && dayElement <= DateTime.DaysInMonth(yearElement, monthElement))
                 {
-                    // The day is only checked once the month and year are known to be valid,
-                    // because DaysInMonth throws for a month outside 1 to 12.
-                    case var case2 when 1 <= case2 && case2 <= DateTime.DaysInMonth(yearElement, monthElement):
-                        {
-                            goodDay = true;
-                            break;
-                        }
+                    goodDay = true;
                 }
             }
         }
@@ -203,7 +191,7 @@ namespace selberio
         bool EndDateExists;
         if (Information.IsDate(FromDate))
         {
-            EndDate = Conversions.ToDate(FromDate);
+            StartDate = Conversions.ToDate(FromDate);
             StartDateExists = true;
         }
         else
@@ -213,7 +201,7 @@ namespace selberio
 
         if (Information.IsDate(ToDate))
         {
-            StartDate = Conversions.ToDate(ToDate);
+            EndDate = Conversions.ToDate(ToDate);
             EndDateExists = true;
         }
         else
@@ -228,7 +216,7 @@ namespace selberio
 
         if (StartDateExists & EndDateExists)
         {
-            if (Microsoft.VisualBasic.DateAndTime.DateDiff(DateInterval.Day, EndDate, StartDate) < 0L)
+            if (Microsoft.VisualBasic.DateAndTime.DateDiff(DateInterval.Day, StartDate, EndDate) < 0L)
             {
                 return false;
             }
@@ -246,7 +234,7 @@ namespace selberio
 
         if (StartDateExists & !EndDateExists)
         {
-            if (Microsoft.VisualBasic.DateAndTime.DateDiff(DateInterval.Day, EndDate, TestDateObj) >= 0L)
+            if (Microsoft.VisualBasic.DateAndTime.DateDiff(DateInterval.Day, StartDate, TestDateObj) >= 0L)
             {
                 return true;
             }
@@ -255,14 +243,14 @@ namespace selberio
         }
         else if (StartDateExists & EndDateExists)
         {
-            if (Microsoft.VisualBasic.DateAndTime.DateDiff(DateInterval.Day, EndDate, TestDateObj) >= 0L & Microsoft.VisualBasic.DateAndTime.DateDiff(DateInterval.Day, TestDateObj, StartDate) >= 0L)
+            if (Microsoft.VisualBasic.DateAndTime.DateDiff(DateInterval.Day, StartDate, TestDateObj) >= 0L & Microsoft.VisualBasic.DateAndTime.DateDiff(DateInterval.Day, TestDateObj, EndDate) >= 0L)
             {
                 return true;
             }
 
             return false;
         }
-        else if (Microsoft.VisualBasic.DateAndTime.DateDiff(DateInterval.Day, TestDateObj, StartDate) >= 0L)
+        else if (Microsoft.VisualBasic.DateAndTime.DateDiff(DateInterval.Day, TestDateObj, EndDate) >= 0L)
         {
             return true;
         }
@@ -391,8 +379,7 @@ namespace selberio
     /// </summary>
     public DateTime SortDateToDate(string SortDate)
     {
-        var ThisDate = new DateTime(Conversions.ToInteger(SortDate.Substring(0, 4)), Conversions.ToInteger(SortDate.Substring(4, 2)), Conversions.ToInteger(SortDate.Substring(6, 2)));
-        return ThisDate;
+        return new DateTime(Conversions.ToInteger(SortDate.Substring(0, 4)), Conversions.ToInteger(SortDate.Substring(4, 2)), Conversions.ToInteger(SortDate.Substring(6, 2)));
     }
     
     public string TenCharacterDate(string ShortDate)
@@ -428,8 +415,8 @@ namespace selberio
         RetVal = 0;
         int J;
         DateTime PartialDate;
-        var loopTo = DateTime.DaysInMonth(PassedDate.Year, PassedDate.Month);
-        for (J = 1; J <= loopTo; J++)
+        var DaysInMonth = DateTime.DaysInMonth(PassedDate.Year, PassedDate.Month);
+        for (J = 1; J <= DaysInMonth; J++)
         {
             PartialDate = BuildDate(DateMonth, J.ToString(), DateYear);
             var DayNumber = (int)PartialDate.DayOfWeek;
@@ -457,8 +444,7 @@ namespace selberio
     /// </summary>
     private void CheckForNothingDate(ref DateTime TestDate, string SubDate)
     {
-        var CompResult = DateTime.Compare(TestDate, DateTime.MinValue);
-        if (CompResult == 0)
+        if (DateTime.Compare(TestDate, DateTime.MinValue) == 0)
             TestDate = InternalToDate(SubDate);
     }
     
@@ -473,8 +459,8 @@ namespace selberio
         var Separator = "";
         var StringPiece = "";
         int I;
-        var loopTo = ShortDate.Length - 1;
-        for (I = 0; I <= loopTo; I++)
+        var LastCharIndex = ShortDate.Length - 1;
+        for (I = 0; I <= LastCharIndex; I++)
         {
             StringPiece = ShortDate.Substring(I, 1);
             if (!Versioned.IsNumeric(StringPiece))
@@ -486,8 +472,8 @@ namespace selberio
 
         DateElements = ShortDate.Split(Conversions.ToChar(Separator));
         int J;
-        var loopTo1 = DateElements.GetUpperBound(0);
-        for (J = 0; J <= loopTo1; J++)
+        var LastElement = DateElements.GetUpperBound(0);
+        for (J = 0; J <= LastElement; J++)
         {
             switch (DateElements[J].Length)
             {
