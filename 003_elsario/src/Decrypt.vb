@@ -15,7 +15,7 @@ Public Class Decrypt
 		meInputType = InputType.None
 	End Sub
 
-	Public Sub New(ByVal EncryptedString As [String])
+	Public Sub New(ByVal EncryptedString As String)
 		EncryptedArray = Nothing
 		Me.EncryptedString = EncryptedString
 		meInputType = InputType.AsString
@@ -60,89 +60,75 @@ Public Class Decrypt
 
 	Public ReadOnly Property PlainText() As String
 		Get
-			Dim XString As [String] = ""
+			Dim Decrypted As String = ""
 
 			Select Case meInputType
 				Case InputType.AsArray
-					XString = DecryptedString(mtEncryptedArray)
-					Exit Select
+					Decrypted = DecryptedString(mtEncryptedArray)
 				Case InputType.AsString
-					XString = DecryptedString(mtEncryptedString)
-					Exit Select
+					Decrypted = DecryptedString(mtEncryptedString)
 			End Select
-			Return XString
+			Return Decrypted
 		End Get
 	End Property
 
-	Private Function DecryptedString(ByVal OldString As String()) As [String]
-		Dim StringCount As Integer
-		Dim XString As [String] = ""
+	Private Function DecryptedString(ByVal EncryptedChunks As String()) As String
+		Dim ChunkIndex As Integer
+		Dim Decrypted As String = ""
 
-		For StringCount = 0 To OldString.GetUpperBound(0)
-			XString += DecryptChunk(OldString(StringCount))
+		For ChunkIndex = 0 To EncryptedChunks.GetUpperBound(0)
+			Decrypted += DecryptChunk(EncryptedChunks(ChunkIndex))
 		Next
-		Return XString
+		Return Decrypted
 	End Function
 
-	Private Function DecryptedString(ByVal OldString As String) As [String]
-		Dim StringIndex As Integer
-		Dim XString As [String] = ""
+	Private Function DecryptedString(ByVal EncryptedText As String) As String
+		Dim ChunkStart As Integer
+		Dim Decrypted As String = ""
 
-		For StringIndex = 0 To OldString.Length - 1 Step 28
-			XString += DecryptChunk(OldString.Substring(StringIndex, 28))
+		For ChunkStart = 0 To EncryptedText.Length - 1 Step 28
+			Decrypted += DecryptChunk(EncryptedText.Substring(ChunkStart, 28))
 		Next
-		Return XString
+		Return Decrypted
 	End Function
 
-	Private Function DecryptChunk(ByVal OldString As String) As [String]
-		Dim Startindex As Integer
-		Dim istart As Integer
-		Dim mtTemp As String = ""
+	Private Function DecryptChunk(ByVal EncryptedChunk As String) As String
+		Dim KeyPosition As Integer
+		Dim ChunkLength As Integer
+		Dim Chunk As String = ""
 
-		istart = Asc(OldString.Substring(0, 1)) - 33
+		ChunkLength = Asc(EncryptedChunk.Substring(0, 1)) - 33
 
-		For i As Integer = 1 To istart
-			Select Case i
+		For CharNumber As Integer = 1 To ChunkLength
+			Select Case CharNumber
 				Case 1
-					Startindex = 25
-					Exit Select
+					KeyPosition = 25
 				Case 2
-					Startindex = 24
-					Exit Select
+					KeyPosition = 24
 				Case 3
-					Startindex = 22
-					Exit Select
+					KeyPosition = 22
 				Case 4
-					Startindex = 19
-					Exit Select
+					KeyPosition = 19
 				Case 5
-					Startindex = 18
-					Exit Select
+					KeyPosition = 18
 				Case 6
-					Startindex = 16
-					Exit Select
+					KeyPosition = 16
 				Case 7
-					Startindex = 13
-					Exit Select
+					KeyPosition = 13
 				Case 8
-					Startindex = 12
-					Exit Select
+					KeyPosition = 12
 				Case 9
-					Startindex = 10
-					Exit Select
+					KeyPosition = 10
 				Case 10
-					Startindex = 7
-					Exit Select
+					KeyPosition = 7
 				Case 11
-					Startindex = 6
-					Exit Select
+					KeyPosition = 6
 				Case 12
-					Startindex = 4
-					Exit Select
+					KeyPosition = 4
 			End Select
 
-			mtTemp += ChrW((159 - AscW(OldString.Substring(Startindex - 1, 1))) And &HFFFF)
+			Chunk += ChrW((159 - AscW(EncryptedChunk.Substring(KeyPosition - 1, 1))) And &HFFFF)
 		Next
-		Return mtTemp
+		Return Chunk
 	End Function
 End Class

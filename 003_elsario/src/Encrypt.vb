@@ -17,17 +17,17 @@ Public Class Encrypt
 
 	Public ReadOnly Property EncryptedText() As String
 		Get
-			Dim bcount As Integer
-			Dim xtemp As [String] = ""
+			Dim ChunkIndex As Integer
+			Dim Joined As String = ""
 
 			If mtPlainText.Length > 0 Then
 
-				Dim xArray As String() = EncryptedArray
-				For bcount = 0 To xArray.GetUpperBound(0)
-					xtemp += xArray(bcount)
+				Dim Chunks As String() = EncryptedArray
+				For ChunkIndex = 0 To Chunks.GetUpperBound(0)
+					Joined += Chunks(ChunkIndex)
 				Next
 			End If
-			Return xtemp
+			Return Joined
 		End Get
 	End Property
 
@@ -45,139 +45,112 @@ Public Class Encrypt
 	End Property
 
 
-	Private Function EncryptedString(ByVal OldString As String) As String()
-		Dim stringarray As [String]() = New [String](-1) {}
-		Dim xalength As Integer = -1
-		Dim ymid As [String]
+	Private Function EncryptedString(ByVal RemainingText As String) As String()
+		Dim Chunks As String() = New String(-1) {}
+		Dim LastChunk As Integer = -1
+		Dim Chunk As String
 
-		Do While OldString.Length > 0
-			If OldString.Length > 12 Then
-				ymid = OldString.Substring(0, 12)
-				OldString = OldString.Substring(12)
+		Do While RemainingText.Length > 0
+			If RemainingText.Length > 12 Then
+				Chunk = RemainingText.Substring(0, 12)
+				RemainingText = RemainingText.Substring(12)
 			Else
-				ymid = OldString
-				OldString = ""
+				Chunk = RemainingText
+				RemainingText = ""
 			End If
 
-			xalength += 1
-			ReDim Preserve stringarray(xalength)
+			LastChunk += 1
+			ReDim Preserve Chunks(LastChunk)
 
-			stringarray(xalength) = EncryptChunk(ymid)
+			Chunks(LastChunk) = EncryptChunk(Chunk)
 
 		Loop
-		Return stringarray
+		Return Chunks
 
 	End Function
 
-	Private Function EncryptChunk(ByVal XString As String) As String
-		Dim Startindex As Integer
-		Dim Endindex As Integer
+	Private Function EncryptChunk(ByVal Chunk As String) As String
+		Dim CharNumber As Integer
+		Dim KeyPosition As Integer
 		Dim CodeKey As String
-		Dim ycount As Integer
+		Dim ChunkLength As Integer
 
-		ycount = XString.Length
+		ChunkLength = Chunk.Length
 
-		CodeKey = Chr(ycount + 33) + Space(27)
+		CodeKey = Chr(ChunkLength + 33) + Space(27)
 
-		For Startindex = 1 To 12
+		For CharNumber = 1 To 12
 
-			Select Case Startindex
+			Select Case CharNumber
 				Case 1
-					Endindex = 25
-					Exit Select
+					KeyPosition = 25
 				Case 2
-					Endindex = 24
-					Exit Select
+					KeyPosition = 24
 				Case 3
-					Endindex = 22
-					Exit Select
+					KeyPosition = 22
 				Case 4
-					Endindex = 19
-					Exit Select
+					KeyPosition = 19
 				Case 5
-					Endindex = 18
-					Exit Select
+					KeyPosition = 18
 				Case 6
-					Endindex = 16
-					Exit Select
+					KeyPosition = 16
 				Case 7
-					Endindex = 13
-					Exit Select
+					KeyPosition = 13
 				Case 8
-					Endindex = 12
-					Exit Select
+					KeyPosition = 12
 				Case 9
-					Endindex = 10
-					Exit Select
+					KeyPosition = 10
 				Case 10
-					Endindex = 7
-					Exit Select
+					KeyPosition = 7
 				Case 11
-					Endindex = 6
-					Exit Select
+					KeyPosition = 6
 				Case 12
-					Endindex = 4
-					Exit Select
+					KeyPosition = 4
 			End Select
 
-			If Startindex <= ycount Then
-				Mid(CodeKey, Endindex, 1) = ChrW((159 - AscW(XString.Substring(Startindex - 1, 1))) And &HFFFF)
+			If CharNumber <= ChunkLength Then
+				Mid(CodeKey, KeyPosition, 1) = ChrW((159 - AscW(Chunk.Substring(CharNumber - 1, 1))) And &HFFFF)
 			Else
 				Randomize(Now.Second / Now.Millisecond)
-				Mid(CodeKey, Endindex, 1) = Chr(Int(94 * Rnd() + 33))
+				Mid(CodeKey, KeyPosition, 1) = Chr(Int(94 * Rnd() + 33))
 			End If
 		Next
 
-		For Startindex = 1 To 15
-			Select Case Startindex
+		For CharNumber = 1 To 15
+			Select Case CharNumber
 				Case 1
-					Endindex = 2
-					Exit Select
+					KeyPosition = 2
 				Case 2
-					Endindex = 3
-					Exit Select
+					KeyPosition = 3
 				Case 3
-					Endindex = 5
-					Exit Select
+					KeyPosition = 5
 				Case 4
-					Endindex = 8
-					Exit Select
+					KeyPosition = 8
 				Case 5
-					Endindex = 9
-					Exit Select
+					KeyPosition = 9
 				Case 6
-					Endindex = 11
-					Exit Select
+					KeyPosition = 11
 				Case 7
-					Endindex = 14
-					Exit Select
+					KeyPosition = 14
 				Case 8
-					Endindex = 15
-					Exit Select
+					KeyPosition = 15
 				Case 9
-					Endindex = 17
-					Exit Select
+					KeyPosition = 17
 				Case 10
-					Endindex = 20
-					Exit Select
+					KeyPosition = 20
 				Case 11
-					Endindex = 21
-					Exit Select
+					KeyPosition = 21
 				Case 12
-					Endindex = 23
-					Exit Select
+					KeyPosition = 23
 				Case 13
-					Endindex = 26
-					Exit Select
+					KeyPosition = 26
 				Case 14
-					Endindex = 27
-					Exit Select
+					KeyPosition = 27
 				Case 15
-					Endindex = 28
-					Exit Select
+					KeyPosition = 28
 			End Select
 			Randomize(Now.Second / Now.Millisecond)
-			Mid(CodeKey, Endindex, 1) = Chr(Int(94 * Rnd() + 33))
+			Mid(CodeKey, KeyPosition, 1) = Chr(Int(94 * Rnd() + 33))
 		Next
 
 		Return CodeKey
