@@ -5,7 +5,7 @@ Public Class C_Extended_Listbox
     ''' cleared.
     ''' </summary>
     Private Class C_CloneTable
-        Private _cloneTable As New DataTable
+        Private _cloneTable As DataTable
         Public Sub New(parentTable As DataTable)
             _cloneTable = parentTable.Copy()
         End Sub
@@ -144,8 +144,7 @@ Public Class C_Extended_Listbox
     Public Sub RemoveAt(index As Integer)
         ' The copy is taken first so that a failed removal, such as a bad index, leaves the list
         ' as it was.
-        Dim cloneTable As New DataTable
-        cloneTable = _dataTable.Copy()
+        Dim cloneTable As DataTable = _dataTable.Copy()
         Try
             _dataTable.Rows.RemoveAt(index)
         Catch ex As Exception
@@ -319,20 +318,16 @@ Public Class C_Extended_Listbox
     End Sub
 
     Private Function IndexOfNewRow(newText As String, newTag As String) As Integer
-        Dim retValue As Integer
-        Dim rowsMatch As Boolean = False
         ' Scans from the bottom, so when several rows share the same text and tag, the highest
         ' index is returned. Returns -1 when nothing matches.
         For i As Integer = BottomIndex To 0 Step -1
             Dim currentRow As DataRow = _dataTable.Rows(i)
             If currentRow(strListText) = newText AndAlso currentRow(strTag) = newTag Then
-                retValue = i
-                Return retValue
+                Return i
             End If
             currentRow = Nothing
         Next
-        If Not rowsMatch Then retValue = -1
-        Return retValue
+        Return -1
     End Function
 
     Private Sub InsertNthRow(index As Integer, insertText As String, insertTag As String)
