@@ -114,7 +114,7 @@ Public Class Print_Window
         rtbText.Focus()
     End Sub
 
-    Private Sub btnDone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
+    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
         Me.Close()
     End Sub
 
@@ -200,8 +200,7 @@ Public Class Print_Window
 
     Public Property DocumentName() As String
         Get
-            Dim r As String = _documentName
-            Return r
+            Return _documentName
         End Get
         Set(ByVal Value As String)
             ' In VB, Nothing compares equal to String.Empty. A Nothing value is therefore stored
@@ -217,8 +216,7 @@ Public Class Print_Window
 
     Public Property HideSelection() As Boolean
         Get
-            Dim r As Boolean = _hideSelection
-            Return r
+            Return _hideSelection
         End Get
         Set(ByVal Value As Boolean)
             _hideSelection = Value
@@ -227,8 +225,7 @@ Public Class Print_Window
 
     Public Property ShowSave() As Boolean
         Get
-            Dim r As Boolean = _showSave
-            Return r
+            Return _showSave
         End Get
         Set(ByVal Value As Boolean)
             _showSave = Value
@@ -237,8 +234,7 @@ Public Class Print_Window
 
     Public Property TitleText() As String
         Get
-            Dim r As String = _titleText
-            Return r
+            Return _titleText
         End Get
         Set(ByVal Value As String)
             ' Same rule as DocumentName: Nothing or empty is stored as "".
@@ -270,8 +266,7 @@ Public Class Print_Window
 
     Public Property AllowMargins() As Boolean
         Get
-            Dim r As Boolean = _allowMargins
-            Return r
+            Return _allowMargins
         End Get
         Set(ByVal Value As Boolean)
             _allowMargins = Value
@@ -280,8 +275,7 @@ Public Class Print_Window
 
     Public Property AllowOrientation() As Boolean
         Get
-            Dim r As Boolean = _allowOrientation
-            Return r
+            Return _allowOrientation
         End Get
         Set(ByVal Value As Boolean)
             _allowOrientation = Value
@@ -290,8 +284,7 @@ Public Class Print_Window
 
     Public Property AllowPaper() As Boolean
         Get
-            Dim r As Boolean = _allowPaper
-            Return r
+            Return _allowPaper
         End Get
         Set(ByVal Value As Boolean)
             _allowPaper = Value
@@ -300,8 +293,7 @@ Public Class Print_Window
 
     Public Property AllowPrinter() As Boolean
         Get
-            Dim r As Boolean = _allowPrinter
-            Return r
+            Return _allowPrinter
         End Get
         Set(ByVal Value As Boolean)
             _allowPrinter = Value
@@ -312,8 +304,7 @@ Public Class Print_Window
     'adjust the value to the limit.
     Public Property BottomMargin() As Single
         Get
-            Dim r As Single = _marginBottom / 100
-            Return r
+            Return _marginBottom / 100
         End Get
         Set(ByVal Value As Single)
             Dim v As Single
@@ -334,8 +325,7 @@ Public Class Print_Window
 
     Public Property Landscape() As Boolean
         Get
-            Dim r As Boolean = _landscape
-            Return r
+            Return _landscape
         End Get
         Set(ByVal Value As Boolean)
             _landscape = Value
@@ -346,8 +336,7 @@ Public Class Print_Window
     'adjust the value to the limit.
     Public Property LeftMargin() As Single
         Get
-            Dim r As Single = _marginLeft / 100
-            Return r
+            Return _marginLeft / 100
         End Get
         Set(ByVal Value As Single)
             Dim v As Single
@@ -369,8 +358,7 @@ Public Class Print_Window
     'adjust the value to the limit.
     Public Property RightMargin() As Single
         Get
-            Dim r As Single = _marginRight / 100
-            Return r
+            Return _marginRight / 100
         End Get
         Set(ByVal Value As Single)
             Dim v As Single
@@ -390,8 +378,7 @@ Public Class Print_Window
     'adjust the value to the limit.
     Public Property TopMargin() As Single
         Get
-            Dim r As Single = _marginTop / 100
-            Return r
+            Return _marginTop / 100
         End Get
         Set(ByVal Value As Single)
             Dim v As Single
@@ -421,8 +408,7 @@ Public Class Print_Window
 
     Public Property AllowPrintToFile() As Boolean
         Get
-            Dim r As Boolean = _allowPrintToFile
-            Return r
+            Return _allowPrintToFile
         End Get
         Set(ByVal Value As Boolean)
             _allowPrintToFile = Value
@@ -431,8 +417,7 @@ Public Class Print_Window
 
     Public Property AllowSelection() As Boolean
         Get
-            Dim r As Boolean = _allowSelection
-            Return r
+            Return _allowSelection
         End Get
         Set(ByVal Value As Boolean)
             _allowSelection = Value
@@ -441,8 +426,7 @@ Public Class Print_Window
 
     Public Property AllowSomePages() As Boolean
         Get
-            Dim r As Boolean = _allowSomePages
-            Return r
+            Return _allowSomePages
         End Get
         Set(ByVal Value As Boolean)
             _allowSomePages = Value
@@ -451,8 +435,7 @@ Public Class Print_Window
 
     Public Property ShowHelp() As Boolean
         Get
-            Dim r As Boolean = _showHelp
-            Return r
+            Return _showHelp
         End Get
         Set(ByVal Value As Boolean)
             _showHelp = Value
@@ -461,8 +444,7 @@ Public Class Print_Window
 
     Public Property ShowNetwork() As Boolean
         Get
-            Dim r As Boolean = _showNetwork
-            Return r
+            Return _showNetwork
         End Get
         Set(ByVal Value As Boolean)
             _showNetwork = Value
@@ -471,8 +453,7 @@ Public Class Print_Window
 
     Public Property TooltipsActive() As Boolean
         Get
-            Dim r As Boolean = _tooltipsActive
-            Return r
+            Return _tooltipsActive
         End Get
         Set(ByVal Value As Boolean)
             _tooltipsActive = Value
@@ -585,7 +566,7 @@ Public Class Print_Window
     End Sub
 
     'the print window hot key event
-    Private Sub F_PrintWindow_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub Print_Window_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         'ctrl + t activates and deactivates the tooltips
         If e.Control AndAlso e.KeyCode = Keys.T Then
             ' Toggles the tooltips for this window. The new state also updates the field read back
