@@ -44,7 +44,7 @@ Public Class BLL_Banks
 
       Dim tst_in As IO.StreamReader = File.OpenText(mtFilePath)
       Dim tcs As New C_Strings
-      Dim test_item As BLL_Bank
+      Dim abk_item As BLL_Bank
       Dim atr_input() As String
 
       Do While tst_in.Peek <> -1
@@ -52,8 +52,8 @@ Public Class BLL_Banks
          ' Lines with fewer than three fields are skipped without notice. Duplicate keys are
          ' loaded as they stand.
          If atr_input.GetUpperBound(0) >= 2 Then
-            test_item = New BLL_Bank
-            With test_item
+            abk_item = New BLL_Bank
+            With abk_item
                .Key = atr_input(0)
                .Name = atr_input(1)
                .RoutingNumber = atr_input(2)
@@ -64,8 +64,8 @@ Public Class BLL_Banks
                   .SaveAddress = atr_input(3)
                End If
             End With
-            List.Add(test_item)
-            test_item = Nothing
+            List.Add(abk_item)
+            abk_item = Nothing
          End If
       Loop
 
@@ -83,7 +83,7 @@ Public Class BLL_Banks
    ''' </summary>
    Public Sub Remove(ByVal RemoveItem As BLL_Bank)
       If List.Count > 0 Then
-         Dim abk_test As New BLL_Bank
+         Dim abk_test As BLL_Bank
          Dim iX As Int32
          Dim ItemKey As String = RemoveItem.Key
          For iX = 0 To List.Count - 1
@@ -116,7 +116,7 @@ Public Class BLL_Banks
    ''' is left unchanged.
    ''' </summary>
    Public Sub Save()
-      Dim abk_item As New BLL_Bank
+      Dim abk_item As BLL_Bank
       ' With Count 0 both arrays are empty, so no lines are written and the existing file is
       ' truncated to nothing.
       Dim atr_sort(Count - 1) As String
@@ -179,9 +179,9 @@ Public Class BLL_Banks
    ''' </summary>
    Public ReadOnly Property IndexOf(ByVal ItemKey As String) As String
       Get
-         Dim iIndex As String = CStr(-1)
+         Dim iIndex As String = "-1"
          If List.Count > 0 Then
-            Dim abk_test As New BLL_Bank
+            Dim abk_test As BLL_Bank
             For iX As Int32 = 0 To List.Count - 1
                abk_test = DirectCast(List.Item(iX), BLL_Bank)
                If abk_test.Key = ItemKey Then

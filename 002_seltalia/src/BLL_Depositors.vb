@@ -41,7 +41,7 @@ Public Class BLL_Depositors
 
       Dim tst_in As IO.StreamReader = File.OpenText(mtFilePath)
       Dim tcs As New C_Strings
-      Dim dpt_test_item As BLL_Depositor
+      Dim dpt_item As BLL_Depositor
       Dim atr_input() As String
 
       Do While tst_in.Peek <> -1
@@ -49,8 +49,8 @@ Public Class BLL_Depositors
          ' At least four fields are needed: key, name, account type and account number. Shorter
          ' lines are skipped.
          If atr_input.GetUpperBound(0) >= 3 Then
-            dpt_test_item = New BLL_Depositor
-            With dpt_test_item
+            dpt_item = New BLL_Depositor
+            With dpt_item
                .Key = atr_input(0)
                .Name = atr_input(1)
                ' The account type is stored as its integer value. A non-numeric field makes CInt
@@ -68,8 +68,8 @@ Public Class BLL_Depositors
                   .SaveAddress = atr_input(4)
                End If
             End With
-            List.Add(dpt_test_item)
-            dpt_test_item = Nothing
+            List.Add(dpt_item)
+            dpt_item = Nothing
          End If
       Loop
 
@@ -86,7 +86,7 @@ Public Class BLL_Depositors
    ''' </summary>
    Public Sub Remove(ByVal RemoveItem As BLL_Depositor)
       If List.Count > 0 Then
-         Dim dpt_test As New BLL_Depositor
+         Dim dpt_test As BLL_Depositor
          Dim iX As Int32
          Dim ItemKey As String = RemoveItem.Key
          For iX = 0 To List.Count - 1
@@ -119,7 +119,7 @@ Public Class BLL_Depositors
    ''' is left empty.
    ''' </summary>
    Public Sub Save()
-      Dim dpt_item As New BLL_Depositor
+      Dim dpt_item As BLL_Depositor
       Dim iCount As Int32 = -1
       Dim atr_sort(Count - 1) As String
       Dim atr_itm_loc(Count - 1) As String
@@ -186,9 +186,9 @@ Public Class BLL_Depositors
    ''' </summary>
    Public ReadOnly Property IndexOf(ByVal ItemKey As String) As String
       Get
-         Dim iIndex As String = CStr(-1)
+         Dim iIndex As String = "-1"
          If List.Count > 0 Then
-            Dim dpt_test As New BLL_Depositor
+            Dim dpt_test As BLL_Depositor
             For iX As Int32 = 0 To List.Count - 1
                dpt_test = DirectCast(List.Item(iX), BLL_Depositor)
                If dpt_test.Key = ItemKey Then

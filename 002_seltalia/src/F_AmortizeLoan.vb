@@ -6,7 +6,7 @@ Partial Public Class F_AmortizeLoan
     ''' elements; index 0 is never read.
     ''' </summary>
     Dim mdInterestPayments() As Double
-    Dim mdLoanPayment As Double = CDbl(0)
+    Dim mdLoanPayment As Double = 0
     Dim miMonths As Integer = 0
     Dim mtLoanAmount As String = ""
     Dim mtPaymentsMadeAt As String = ""
@@ -47,7 +47,7 @@ Partial Public Class F_AmortizeLoan
         Dim payment As Decimal
         Dim paymentNumber As Integer
         Dim MaxLengthNumber As Integer
-        Dim tempString As String
+        Dim monthsText As String
         Dim PaddingNumber As Integer
         Dim PaddingMoney As Integer
         ' Stays Nothing when dates are not included, and is then never read.
@@ -66,9 +66,9 @@ Partial Public Class F_AmortizeLoan
 
         TurnOnHourglass()
 
-        Dim summaries As New belneza_strings.C_Strings
-        amount = summaries.CleanNumber(mtLoanAmount)
-        summaries = Nothing
+        Dim stringRoutines As New belneza_strings.C_Strings
+        amount = stringRoutines.CleanNumber(mtLoanAmount)
+        stringRoutines = Nothing
 
         'Setup report
         rtbText = New RichTextBox()
@@ -80,14 +80,14 @@ Partial Public Class F_AmortizeLoan
         AddBlankLine()
 
         PaddingMoney = 20
-        tempString = miMonths.ToString()
+        monthsText = miMonths.ToString()
         AddText("Loan Amount:".PadRight(PaddingMoney), False)
         AddText(amount.ToString("C2"), True)
         AddText("Rate:".PadRight(PaddingMoney), False)
         AddText(mtRate, False)
         AddText("%", True)
         AddText("Term:".PadRight(PaddingMoney), False)
-        AddText(tempString, False)
+        AddText(monthsText, False)
         AddText(" months", True)
         AddText("Payments Made At:".PadRight(PaddingMoney), False)
         AddText(mtPaymentsMadeAt, True)
@@ -97,7 +97,7 @@ Partial Public Class F_AmortizeLoan
         PaddingNumber = 6
         ' The Number column is at least 6 wide, for its heading, and widens to fit the digits of
         ' the term.
-        If PaddingNumber < tempString.Length Then PaddingNumber = tempString.Length
+        If PaddingNumber < monthsText.Length Then PaddingNumber = monthsText.Length
 
         ' Money columns are at least 9 wide, or the loan amount text's length if longer, plus 2
         ' for spacing; "250000.00" gives 11.
@@ -121,8 +121,8 @@ Partial Public Class F_AmortizeLoan
         ' Formatting to two decimals and assigning back to a Decimal rounds the payment to cents,
         ' e.g. 536.8216 becomes 536.82.
         payment = mdLoanPayment.ToString("C2")
-        interestAmount = CDec(0)
-        principalAmount = CDec(0)
+        interestAmount = 0
+        principalAmount = 0
         Dim StartingAmount As Decimal = amount
 
         Dim dateRoutines As New selberio.C_DateRoutines

@@ -70,10 +70,7 @@ Public Class F_Banks
 
     Public Property Bank() As BLL_Bank
         Get
-            Dim oBank As BLL_Bank
-            oBank = Me.moBank
-
-            Return oBank
+            Return Me.moBank
         End Get
         Set(ByVal value As BLL_Bank)
             Me.moBank = value

@@ -431,8 +431,7 @@ Public Class F_DepositSlip
     Private Sub cmbBanks_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbBanks.SelectedIndexChanged
 
         Dim ilBanks As New BLL_Banks(mtCommonAppDataFolder, mtUserID)
-        Dim ilBank As New BLL_Bank
-        ilBank = ilBanks(cmbBanks.SelectedIndex)
+        Dim ilBank As BLL_Bank = ilBanks(cmbBanks.SelectedIndex)
         ' The MICR line is built from this label rather than from storage, so the label must
         ' follow the selection.
         lblRoutingNumber.Text = ilBank.RoutingNumber
@@ -448,8 +447,7 @@ Public Class F_DepositSlip
     Private Sub cmbDepositors_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbDepositors.SelectedIndexChanged
 
         Dim ilDepositors As New BLL_Depositors(mtCommonAppDataFolder, mtUserID)
-        Dim ilDepositor As New BLL_Depositor
-        ilDepositor = ilDepositors(cmbDepositors.SelectedIndex)
+        Dim ilDepositor As BLL_Depositor = ilDepositors(cmbDepositors.SelectedIndex)
         ' lblAccountType heads page 1 of the slip, and lblAccountNumber feeds the MICR line.
         lblAccountType.Text = ilDepositor.AccountType.ToString
         lblAccountNumber.Text = ilDepositor.AccountNumber
@@ -972,7 +970,7 @@ Public Class F_DepositSlip
         rtbText.Select(llBeforeLength, llAfterLength - llBeforeLength)
 
         'Define the font
-        rtbText.SelectionFont = New Font("Ariel", 7, FontStyle.Regular)
+        rtbText.SelectionFont = New Font("Arial", 7, FontStyle.Regular)
 
         'Append CrLf if specified
         If WithCrLf Then
@@ -1014,8 +1012,7 @@ Public Class F_DepositSlip
 
         'Show the subtotal
         AddText("Subtotal:".PadRight(intCAPTION_WIDTH), False)
-        ' The 1 converts to True, so this call ends the row.
-        AddText(txtSubtotal.Text.PadLeft(intMONEY_WIDTH), 1)
+        AddText(txtSubtotal.Text.PadLeft(intMONEY_WIDTH), True)
 
     End Sub
 
@@ -1168,9 +1165,6 @@ Public Class F_DepositSlip
         rtbText = New RichTextBox
         rtbText.Font = New Font("Courier New", 8, FontStyle.Regular)
 
-        'Enlarge the font available for print and preview
-        Dim ifFont As New Font("Courier New", 10, FontStyle.Bold)
-
         'Setup and show the top slip
         miRowsPrinted = 0
         Dim liPageNbr As Integer = 1
@@ -1180,8 +1174,7 @@ Public Class F_DepositSlip
 
         Dim liDepositor As Integer = cmbDepositors.SelectedIndex
         Dim ilDepositors As New BLL_Depositors(mtCommonAppDataFolder, mtUserID)
-        Dim ilDepositor As New BLL_Depositor
-        ilDepositor = ilDepositors(liDepositor)
+        Dim ilDepositor As BLL_Depositor = ilDepositors(liDepositor)
         ilDepositors = Nothing
 
         AddBoldText(ilDepositor.Name, True)
@@ -1196,8 +1189,7 @@ Public Class F_DepositSlip
 
         Dim liBank As Integer = cmbBanks.SelectedIndex
         Dim ilBanks As New BLL_Banks(mtCommonAppDataFolder, mtUserID)
-        Dim ilBank As New BLL_Bank
-        ilBank = ilBanks(liBank)
+        Dim ilBank As BLL_Bank = ilBanks(liBank)
         ilBanks = Nothing
 
         AddBoldText(ilBank.Name, True)

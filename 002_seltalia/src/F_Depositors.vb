@@ -6,7 +6,7 @@ Public Class F_Depositors
   ''' <summary>
   ''' KeyPreview is on, so these keys reach the form even while a text box has focus.
   ''' </summary>
-  Private Sub F_Banks_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+  Private Sub F_Depositors_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
     'let ctl-t toggle tooltips on or off
     If e.Control And e.KeyCode = Keys.T Then
       tlpToolTips.Active = Not tlpToolTips.Active
@@ -17,7 +17,7 @@ Public Class F_Depositors
     End If
   End Sub
 
-  Private Sub F_Deposits_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Shown
+  Private Sub F_Depositors_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Shown
     'populate fields with existing data if necessary
     If moDepositor IsNot Nothing Then
       With moDepositor
