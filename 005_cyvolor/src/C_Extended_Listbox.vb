@@ -279,44 +279,6 @@ Public Class C_Extended_Listbox
 #End Region
 
 #Region "Private procedures and functions"
-    Private Sub BubbleSort(ByRef arrayBeingSorted As String(), Optional ByRef tagArray As String() = Nothing, Optional includeZero As Boolean = True)
-        Dim startIndex, lastIndex As Integer
-        If Not includeZero Then startIndex = 1
-        lastIndex = arrayBeingSorted.GetUpperBound(0)
-        Dim doTags As Boolean = False
-        If Not IsNothing(tagArray) Then
-            If tagArray.GetUpperBound(0) = lastIndex Then doTags = True
-        End If
-        If lastIndex <= startIndex Then
-            Return
-        ElseIf (lastIndex - startIndex + 1) = 2 Then
-            If arrayBeingSorted(startIndex) > arrayBeingSorted(lastIndex) Then
-                SwitchValues(arrayBeingSorted(startIndex), arrayBeingSorted(lastIndex))
-                If doTags Then SwitchValues(tagArray(startIndex), tagArray(lastIndex))
-            End If
-        Else
-            For i As Integer = 0 To lastIndex
-                Dim bubbled As Boolean = True
-                For j As Integer = 0 To (lastIndex - 1 - i)
-                    If arrayBeingSorted(j) > arrayBeingSorted(j + 1) Then
-                        SwitchValues(arrayBeingSorted(j), arrayBeingSorted(j + 1))
-                        If doTags Then SwitchValues(tagArray(j), tagArray(j + 1))
-                        bubbled = False
-                    End If
-                Next
-                ' A pass with no swaps means the array is already ordered, so the remaining passes
-                ' are skipped.
-                If bubbled Then Exit Sub
-            Next
-        End If
-    End Sub
-
-    Private Sub SwitchValues(ByRef value1 As String, ByRef value2 As String)
-        Dim x As String = value1
-        value1 = value2
-        value2 = x
-    End Sub
-
     Private Function IndexOfNewRow(newText As String, newTag As String) As Integer
         ' Scans from the bottom, so when several rows share the same text and tag, the highest
         ' index is returned. Returns -1 when nothing matches.
@@ -374,8 +336,8 @@ Public Class C_Extended_Listbox
         If ItemCount < 2 Then Exit Sub
         Dim lastIndex As Integer = BottomIndex
         Dim arrayValuesToSort(lastIndex) As String
-        ' Each slot holds the original row index as text; BubbleSort swaps it alongside the sort
-        ' key, so afterwards it gives the row order to rebuild.
+        ' Each slot holds the original row index as text; C_String_Sort_ASC swaps it alongside
+        ' the sort key, so afterwards it gives the row order to rebuild.
         Dim tagIndexValues(lastIndex) As String
         For i As Integer = 0 To lastIndex
             Select Case True
